@@ -1,0 +1,56 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents myToolStrip As System.Windows.Forms.ToolStrip
+    Friend WithEvents cmboSymbol As System.Windows.Forms.ComboBox
+    Friend WithEvents cmboHierarchy As System.Windows.Forms.ComboBox
+    Friend WithEvents cmboForm As System.Windows.Forms.ComboBox
+    Friend WithEvents scaleBar As System.Windows.Forms.TrackBar
+    Friend WithEvents chkAutomaticScale As System.Windows.Forms.CheckBox
+    Friend WithEvents chkStab As System.Windows.Forms.CheckBox
+    Friend WithEvents txtFactor As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtG As System.Windows.Forms.TextBox
+    Friend WithEvents txtH As System.Windows.Forms.TextBox
+    Friend WithEvents txtJ As System.Windows.Forms.TextBox
+    Friend WithEvents txtK As System.Windows.Forms.TextBox
+    Friend WithEvents txtF As System.Windows.Forms.TextBox
+    Friend WithEvents txtE As System.Windows.Forms.TextBox
+    Friend WithEvents txtD As System.Windows.Forms.ComboBox
+    Friend WithEvents labelTest As System.Windows.Forms.Label
+    Friend WithEvents LineStab As Microsoft.VisualBasic.PowerPacks.LineShape
+    Friend WithEvents RectangleShape1 As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Friend WithEvents lblTxtK As System.Windows.Forms.Label
+    Friend WithEvents lblCmboForm As System.Windows.Forms.Label
+    Friend WithEvents lblCmboHierarchy As System.Windows.Forms.Label
+    Friend WithEvents lblTxtG As System.Windows.Forms.Label
+    Friend WithEvents lblTxtH As System.Windows.Forms.Label
+    Friend WithEvents lblTxtJ As System.Windows.Forms.Label
+    Friend WithEvents lblTxtD As System.Windows.Forms.Label
+    Friend WithEvents lblTxtE As System.Windows.Forms.Label
+    Friend WithEvents lblTxtF As System.Windows.Forms.Label
+    Friend WithEvents btnDate As System.Windows.Forms.Button
+    Friend WithEvents btnImport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnExport As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCancel As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnRefresh As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnPowerPoint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnWord As System.Windows.Forms.ToolStripButton
+    Friend WithEvents myHelpProvider As System.Windows.Forms.HelpProvider
+    Friend WithEvents btnChangeBackColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnChangeForeColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnResetColor As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStripLabel2 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents lblCmboType As System.Windows.Forms.Label
+    Friend WithEvents cmboType As System.Windows.Forms.ComboBox
+    Friend WithEvents rdoLeft As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoCenter As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoRight As System.Windows.Forms.RadioButton
+    Friend WithEvents RectangleBackground As System.Windows.Forms.PictureBox
+    Friend WithEvents chkDotted As System.Windows.Forms.CheckBox
+    Friend WithEvents pnlScale As System.Windows.Forms.Panel
+    Friend WithEvents pnlPreviewSettings As System.Windows.Forms.Panel
+End Class

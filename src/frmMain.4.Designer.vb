@@ -1,0 +1,51 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents txtLB As SymTaZ.LabelTextBox
+    Friend WithEvents txtLM As SymTaZ.LabelTextBox
+    Friend WithEvents txtLT As SymTaZ.LabelTextBox
+    Friend WithEvents txtLTedge As SymTaZ.LabelTextBox
+    Friend WithEvents lblCmboRTedge As System.Windows.Forms.Label
+    Friend WithEvents cmboRTedge As System.Windows.Forms.ComboBox
+    Friend WithEvents cmboStructure03 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblCmboStructure03 As System.Windows.Forms.Label
+    Friend WithEvents lblCmboHierarchy03 As System.Windows.Forms.Label
+    Friend WithEvents lblCmboForm03 As System.Windows.Forms.Label
+    Friend WithEvents cmboHierarchy03 As System.Windows.Forms.ComboBox
+    Friend WithEvents cmboForm03 As System.Windows.Forms.ComboBox
+    Friend WithEvents ShapeContainer4 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents RectangleShape2 As Microsoft.VisualBasic.PowerPacks.RectangleShape
+    Friend WithEvents txtMT As SymTaZ.LabelTextBox
+    Friend WithEvents txtMunderB As SymTaZ.LabelTextBox
+    Friend WithEvents txtMB As SymTaZ.LabelTextBox
+    Friend WithEvents txtRT As SymTaZ.LabelTextBox
+    Friend WithEvents lblCmboTypeGroup03 As System.Windows.Forms.Label
+    Friend WithEvents cmboStructureGroup03 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtRBedge As SymTaZ.LabelTextBox
+    Friend WithEvents txtRB As SymTaZ.LabelTextBox
+    Friend WithEvents txtRM As SymTaZ.LabelTextBox
+    Friend WithEvents rdoRight03 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoCenter03 As System.Windows.Forms.RadioButton
+    Friend WithEvents rdoLeft03 As System.Windows.Forms.RadioButton
+    Friend WithEvents chkDotted03 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkStab03 As System.Windows.Forms.CheckBox
+    Friend WithEvents LineShape2 As Microsoft.VisualBasic.PowerPacks.LineShape
+    Friend WithEvents lblCmboColorStyle03 As System.Windows.Forms.Label
+    Friend WithEvents cmboColorStyle03 As System.Windows.Forms.ComboBox
+    Friend WithEvents lblCmboCondition03 As System.Windows.Forms.Label
+    Friend WithEvents cmboCondition03 As System.Windows.Forms.ComboBox
+    Friend WithEvents txtFactor03 As System.Windows.Forms.TextBox
+    Friend WithEvents scaleBar03 As System.Windows.Forms.TrackBar
+    Friend WithEvents chkTarn As System.Windows.Forms.CheckBox
+    Friend WithEvents kartTabEditor As System.Windows.Forms.TabControl
+    Friend WithEvents kartMilTab As System.Windows.Forms.TabPage
+    Friend WithEvents ShapeContainer5 As Microsoft.VisualBasic.PowerPacks.ShapeContainer
+    Friend WithEvents kartBabsTab As System.Windows.Forms.TabPage
+    Friend WithEvents babsTab As System.Windows.Forms.TabControl
+    Friend WithEvents babsDiverseTab As System.Windows.Forms.TabPage
+    Friend WithEvents babsFuehrungsTab As System.Windows.Forms.TabPage
+    Friend WithEvents txtDarstellungsfuehrungBabsDiv As System.Windows.Forms.TextBox
+    Friend WithEvents txtGueltigkeitBabsDiv As System.Windows.Forms.TextBox
+    Friend WithEvents txtEreigniszeitBabsDiv As System.Windows.Forms.TextBox
+    Friend WithEvents txtKarteMasstabBabsDiv As SymTaZ.LabelTextBox
+End Class
