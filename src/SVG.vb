@@ -922,7 +922,7 @@ Public Class SVG
 
         ' add the vertical padding to the symbol height
         If frmMain.txtK.Text <> "" And frmMain.nmrVertikalFreitext.Value > 0 Then
-            myHeight = myHeight + Convert.ToDouble(frmMain.nmrVertikalFreitext.Value)
+            myHeight = myHeight + System.Convert.ToDouble(frmMain.nmrVertikalFreitext.Value)
         End If
 
     End Sub

@@ -188,22 +188,18 @@ Partial Public Class frmMain
         RefreshDisplay()
     End Sub
 
-    ''' <summary>
-    ''' These three handlers have no Handles clause, so they only run if they are wired up
-    ''' elsewhere.
-    ''' </summary>
-    Private Sub chkStabFo03_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkStabFo03_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkStabFo03.CheckedChanged
         RefreshDisplay()
     End Sub
 
-    Private Sub chkLogFo03_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chkLogFo03_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkLogFo03.CheckedChanged
         RefreshDisplay()
     End Sub
 
-    Private Sub nmrAddForm03_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub nmrAddForm03_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles nmrAddForm03.ValueChanged
         ' Persisted in the user settings so the number of extra formations is kept between
         ' sessions.
-        My.Settings.MoreFormation = Convert.ToInt32(nmrAddForm03.Value)
+        My.Settings.MoreFormation = System.Convert.ToInt32(nmrAddForm03.Value)
         RefreshDisplay()
     End Sub
 

@@ -13,7 +13,7 @@ Partial Public Class frmMain
     ''' other regulation. Process.Start opens the path with the program registered for its file type
     ''' and throws if it cannot be opened.
     ''' </summary>
-    Private Sub btnRegl_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnRegl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRegl.Click
         If CType(cmboStructure03.SelectedItem, ComboItem).id = "ZivilerAufbau" Then
             System.Diagnostics.Process.Start(My.Settings.ReglementBabsFile)
         Else
@@ -118,7 +118,7 @@ Partial Public Class frmMain
         keyUpTimer.Start()
     End Sub
 
-    Private Sub TimerTick()
+    Private Sub TimerTick() Handles keyUpTimer.Tick
         ' Stopped before drawing, so each typing pause gives one refresh; the next refresh needs a
         ' new key-up or lost focus.
         keyUpTimer.Stop()

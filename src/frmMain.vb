@@ -51,6 +51,23 @@ Partial Public Class frmMain
 #End Region
 
 #Region "Windows Minimizing"
+    ''' <summary>
+    ''' Fits the preview to its background and redraws; Geometry calls it after a new symbol list.
+    ''' </summary>
+    Public Sub frmMain_ResizeEnd(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ResizeEnd
+        SVGPreview.SetSVGPreviewPosition(SVGPreview.SVGPreviewRectangle, My.Settings.SVGPreviewMargin)
+        RefreshDisplay()
+    End Sub
+
+    ''' <summary>
+    ''' Maximising and restoring raise no ResizeEnd, so a change of the window state does its work.
+    ''' </summary>
+    Private Sub frmMain_SizeChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.SizeChanged
+        If WindowState <> _oldState Then
+            _oldState = WindowState
+            frmMain_ResizeEnd(sender, e)
+        End If
+    End Sub
 #End Region
 
 #Region "Calendar"

@@ -30,7 +30,7 @@ Partial Public Class frmMain
 
         Try
 
-        Catch ex As Security.SecurityException
+        Catch ex As System.Security.SecurityException
             Logger.Write("Could not send support email (to:" & My.Settings.HelpMail & ";attachment:" & logFileName & "): " & ex.Message, Logger.LEVEL.WARNING)
         End Try
     End Sub
