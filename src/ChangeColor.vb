@@ -57,7 +57,7 @@ Public Class ChangeColor
             For Each myNode In myDocument.ChildNodes
                 For Each myNodeChild In myNode.ChildNodes
                     If myNodeChild.Name = myForms(myFormIndex) Then
-                        Dim myAttribute As XmlAttribute = myNodeChild.Attributes.Item("fill")
+                        Dim myAttribute As XmlAttribute = myNodeChild.Attributes("fill")
                         If myAttribute IsNot Nothing Then
                             ' Appending an attribute whose name already exists replaces the old
                             ' one, so fill ends up set to newColor.

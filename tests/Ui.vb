@@ -1,3 +1,4 @@
+Imports System.Linq
 Imports System.Reflection
 Imports System.Threading
 
@@ -34,6 +35,15 @@ Public Module Ui
         End Get
     End Property
 
+    Public Sub [Stop]()
+        If uiThread Is Nothing Then Return
+        main.Invoke(New Action(Sub()
+                                   main.Close()
+                                   main.Dispose()
+                               End Sub))
+        uiThread.Join(5000)
+    End Sub
+
     Public Sub Run(action As Action)
         Run(Function()
                 action()
@@ -53,6 +63,32 @@ Public Module Ui
     End Sub
 
     ''' <summary>
+    ''' Runs a step that may open modal dialogs on the UI thread, closes each dialog as it opens and
+    ''' returns their texts.
+    ''' </summary>
+    Public Function AnswerDialogs(action As Action) As List(Of String)
+        Return Run(Function()
+                       Dim texts As New List(Of String)
+                       Dim closer As New System.Windows.Forms.Timer With {.Interval = 100}
+                       AddHandler closer.Tick, Sub()
+                                                   For Each open As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                       If open IsNot main AndAlso open.Modal Then
+                                                           texts.Add(open.Text & ": " & String.Join(" ", From c As Control In open.Controls Select c.Text))
+                                                           open.Close()
+                                                       End If
+                                                   Next
+                                               End Sub
+                       closer.Start()
+                       Try
+                           action()
+                       Finally
+                           closer.Dispose()
+                       End Try
+                       Return texts
+                   End Function)
+    End Function
+
+    ''' <summary>
     ''' The SVG that the last redraw wrote.
     ''' </summary>
     Public Function WrittenSvg() As String
@@ -60,3 +96,19 @@ Public Module Ui
     End Function
 
 End Module
+
+''' <summary>
+''' Ends the UI thread's message loop after the last test, so the test domain unloads cleanly.
+''' </summary>
+Public Class UiFixture
+    Implements IDisposable
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ui.Stop()
+    End Sub
+End Class
+
+<CollectionDefinition("ui")>
+Public Class UiCollection
+    Implements ICollectionFixture(Of UiFixture)
+End Class

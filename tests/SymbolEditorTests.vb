@@ -1,0 +1,238 @@
+Imports SymTaZ
+
+''' <summary>
+''' Jobs 2, 3, 5, 6, 7, 11 and 15 on the symbol editor, and the rules they rest on.
+''' </summary>
+<Collection("ui")>
+Public Class SymbolEditorTests
+
+    ''' <summary>
+    ''' Selects the symbol tab and an entry of a list by id, as a user picks it.
+    ''' </summary>
+    Friend Shared Sub Choose(combo As ComboBox, id As String)
+        Dim item = combo.Items.Cast(Of ComboItem).First(Function(i) i.id = id)
+        combo.SelectedItem = item
+    End Sub
+
+    Private Shared Function Draw(setUp As Action(Of frmMain)) As String
+        Return Ui.Run(Function()
+                          Dim f = Ui.Form
+                          f.tabEditors.SelectedTab = f.tabSymbolEditor
+                          f.btnCancel.PerformClick()
+                          setUp(f)
+                          f.btnRefresh.PerformClick()
+                          Return File.ReadAllText(f.TempSVGPath)
+                      End Function)
+    End Function
+
+    <Fact>
+    Public Sub BuildsTheChosenSymbolWithHierarchyStaffAndTexts()
+        Dim svg = Draw(Sub(f)
+                           Choose(f.cmboType, "Armee95")
+                           Choose(f.cmboSymbol, "Panzer")
+                           Choose(f.cmboHierarchy, "Kompanie")
+                           f.chkStab.Checked = True
+                           f.txtD.Text = "(+)"
+                           f.txtE.Text = "CH"
+                           f.txtF.Text = "F1"
+                           f.txtG.Text = "G1"
+                           f.txtH.Text = "H1"
+                           f.txtJ.Text = "J1"
+                           f.txtK.Text = "K1"
+                           f.rdoLeft.Checked = True
+                       End Sub)
+        Assert.Contains("<g id=""Panzer""", svg)
+        Assert.Contains("<g id=""Kompanie""", svg)
+        Assert.Contains("M1 50 L1 60", svg)
+        Assert.Contains(">&#40;&#43;&#41;</text>", svg)
+        For Each expected In {"CH", "F1", "G1", "H1", "J1"}
+            Assert.Contains(" class=""fnt0"">" & expected & "</text>", svg)
+        Next
+        Assert.Contains("text-anchor=""start"" class=""fnt0"">K1</text>", svg)
+        Assert.Contains("Armee95_Truppen Panzer Kompanie -1 (%2b) CH F1 G1 H1 J1 K1", svg)
+    End Sub
+
+    <Fact>
+    Public Sub PlannedDrawsTheDashedBorderAndStaff()
+        Dim svg = Draw(Sub(f)
+                           Choose(f.cmboType, "Armee95")
+                           f.chkStab.Checked = True
+                           f.chkDotted.Checked = True
+                       End Sub)
+        Assert.Contains("stroke-dasharray=""4,3""", svg)
+        Assert.Contains("stroke-dasharray=""2,2""", svg)
+    End Sub
+
+    <Fact>
+    Public Sub CamouflageSwapsToTheTarnFileOfABadgesForm()
+        Dim plain = Draw(Sub(f) Choose(f.cmboType, "Badges"))
+        Dim tarn = Draw(Sub(f)
+                            Choose(f.cmboType, "Badges")
+                            f.chkTarn.Checked = True
+                        End Sub)
+        Assert.Contains("#c00000", plain)
+        Assert.Contains("#556b2f", tarn)
+        Assert.Equal(1, Ui.Run(Function() Ui.Form.cmboForm.Items.Count))
+    End Sub
+
+    <Fact>
+    Public Sub HierarchyElementsAndSymbolsAreSplitAtTheEndMarker()
+        Dim lists = Ui.Run(Function()
+                               Dim f = Ui.Form
+                               f.tabEditors.SelectedTab = f.tabSymbolEditor
+                               Choose(f.cmboType, "Armee95")
+                               Return {f.cmboHierarchy.Items.Cast(Of ComboItem).Select(Function(i) i.id).ToList(),
+                                       f.cmboSymbol.Items.Cast(Of ComboItem).Select(Function(i) i.id).ToList()}
+                           End Function)
+        Assert.Equal({"", "Trupp", "Gruppe", "Zug", "Kompanie", "Bataillon", "Regiment", "Brigade", "Division", "Armeekorps", "Armee"}, lists(0))
+        Assert.Equal({"Artillerie", "Infanterie", "Panzer"}, lists(1))
+    End Sub
+
+    <Fact>
+    Public Sub TextBoxesShowOnlyForListedForms()
+        Dim shown = Ui.Run(Function()
+                               Dim f = Ui.Form
+                               f.tabEditors.SelectedTab = f.tabSymbolEditor
+                               Choose(f.cmboType, "Armee95")
+                               Dim armee = f.txtG.Visible AndAlso f.cmboHierarchy.Visible
+                               Choose(f.cmboType, "Badges")
+                               Return {armee, f.txtG.Visible, f.cmboHierarchy.Visible, f.chkTarn.Visible}
+                           End Function)
+        Assert.Equal({True, False, False, True}, shown)
+    End Sub
+
+    <Fact>
+    Public Sub FreeColoursRecolourAndFillAndResetClearsThem()
+        Dim svg = Draw(Sub(f)
+                           Choose(f.cmboType, "Armee95")
+                           f.GeometryHandler.ForeColor = "#FF0000"
+                           f.GeometryHandler.BackColor = "#00FF00"
+                       End Sub)
+        Assert.Contains("stroke=""#FF0000""", svg)
+        Assert.DoesNotContain("stroke=""#0000ff""", svg)
+        Assert.Contains("fill=""#00FF00""", svg)
+        Dim reset = Ui.Run(Function()
+                               Ui.Form.btnResetColor.PerformClick()
+                               Return File.ReadAllText(Ui.Form.TempSVGPath)
+                           End Function)
+        Assert.DoesNotContain("#FF0000", reset)
+        Assert.DoesNotContain("#00FF00", reset)
+    End Sub
+
+    <Fact>
+    Public Sub ABackColourEqualToTheForeColourIsRefused()
+        Dim svg = Draw(Sub(f)
+                           Choose(f.cmboType, "Armee95")
+                           f.GeometryHandler.ForeColor = "#FF0000"
+                           f.GeometryHandler.BackColor = "#FF0000"
+                       End Sub)
+        Assert.Contains("height=""35"" fill=""none"" stroke=""none""", svg)
+        Assert.Equal("", Ui.Run(Function() Ui.Form.GeometryHandler.BackColor))
+    End Sub
+
+    <Fact>
+    Public Sub TheBlackTypeRecoloursItsBlackStrokes()
+        Dim svg = Draw(Sub(f)
+                           Choose(f.cmboType, "Verkehr")
+                           f.GeometryHandler.ForeColor = "#123456"
+                       End Sub)
+        Assert.Contains("stroke=""#123456""", svg)
+        Assert.DoesNotContain("stroke=""#000000""", svg)
+    End Sub
+
+    <Fact>
+    Public Sub ManualScaleFollowsTheFactorTextAndCapsItAt200()
+        Dim dialogs = Ui.AnswerDialogs(Sub()
+                                           Dim f = Ui.Form
+                                           f.tabEditors.SelectedTab = f.tabSymbolEditor
+                                           f.chkAutomaticScale.Checked = False
+                                           f.txtFactor.Text = "350"
+                                           Ui.KeyUp(f.txtFactor, Keys.Enter)
+                                       End Sub)
+        Assert.Equal({"SymTaZ warning: OK"}, dialogs)
+        Assert.Equal(20000, Ui.Run(Function() Ui.Form.scaleBar.Value))
+        Assert.Contains("scale(200)", Ui.WrittenSvg())
+        Dim refused = Ui.Run(Function()
+                                 Dim key As New KeyEventArgs(Keys.A)
+                                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ui.Form.txtFactor, {key})
+                                 Dim digit As New KeyEventArgs(Keys.D5)
+                                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ui.Form.txtFactor, {digit})
+                                 Return {key.SuppressKeyPress, digit.SuppressKeyPress}
+                             End Function)
+        Assert.Equal({True, False}, refused)
+        Ui.Run(Sub() Ui.Form.chkAutomaticScale.Checked = True)
+    End Sub
+
+    <Fact>
+    Public Sub ScaleMenuSetsAndSavesTheFactor()
+        Dim svg = Ui.Run(Function()
+                             Dim f = Ui.Form
+                             f.tabEditors.SelectedTab = f.tabSymbolEditor
+                             Dim scaleMenu = CType(CType(f.MainMenuStrip.Items("mnuSettings"), ToolStripMenuItem).DropDownItems("mnuScale"), ToolStripMenuItem)
+                             scaleMenu.DropDownItems("3").PerformClick()
+                             Return File.ReadAllText(f.TempSVGPath)
+                         End Function)
+        Assert.Contains("scale(3)", svg)
+        Assert.Equal({"3", "3.00", "False"}, Ui.Run(Function() {SymTaZ.My.MySettings.Default.Scale, Ui.Form.txtFactor.Text, Ui.Form.chkAutomaticScale.Checked.ToString()}))
+        Ui.Run(Sub() CType(CType(Ui.Form.MainMenuStrip.Items("mnuSettings"), ToolStripMenuItem).DropDownItems("mnuScale"), ToolStripMenuItem).DropDownItems("auto").PerformClick())
+    End Sub
+
+    <Fact>
+    Public Sub PreviewSettingsAreSavedAndDrawn()
+        Dim svg = Draw(Sub(f) f.nmrFontSize.Value = 12)
+        Assert.Contains("font-size:12pt", svg)
+        Assert.Equal(12, Ui.Run(Function() SymTaZ.My.MySettings.Default.FontSize))
+        Ui.Run(Sub() Ui.Form.nmrFontSize.Value = 10)
+    End Sub
+
+    <Fact>
+    Public Sub SearchFiltersTheSymbolsAndAllBringsThemBack()
+        Dim found = Ui.Run(Function()
+                               Dim f = Ui.Form
+                               f.tabEditors.SelectedTab = f.tabSymbolEditor
+                               Choose(f.cmboType, "Armee95")
+                               f.txtSearch.Text = "panz"
+                               f.btnSearch.PerformClick()
+                               Dim hit = String.Join(",", f.cmboSymbol.Items.Cast(Of ComboItem).Select(Function(i) i.id))
+                               f.txtSearch.Text = "zzz"
+                               f.btnSearch.PerformClick()
+                               Dim miss = f.cmboSymbol.Text
+                               f.btnAll.PerformClick()
+                               Return {hit, miss, f.cmboSymbol.Items.Count.ToString(), f.btnAll.Enabled.ToString()}
+                           End Function)
+        Assert.Equal({"Panzer", "nicht gefunden", "3", "False"}, found)
+    End Sub
+
+    <Fact>
+    Public Sub DateButtonWritesThePickedDateInTheChosenFormat()
+        Dim text = Ui.Run(Function()
+                              Dim f = Ui.Form
+                              f.tabEditors.SelectedTab = f.tabSymbolEditor
+                              Choose(f.cmboType, "Armee95")
+                              Dim dateMenu = CType(CType(f.MainMenuStrip.Items("mnuSettings"), ToolStripMenuItem).DropDownItems("mnuDateFormat"), ToolStripMenuItem)
+                              dateMenu.DropDownItems("dd.MM.yyyy").PerformClick()
+                              f.btnDate.PerformClick()
+                              Dim calendar = f.btnDate.Parent.Controls.OfType(Of MonthCalendar).Single()
+                              calendar.SetDate(New Date(2026, 3, 7))
+                              GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(calendar, {New DateRangeEventArgs(calendar.SelectionStart, calendar.SelectionEnd)})
+                              Return f.txtG.Text & "|" & f.btnDate.Parent.Controls.OfType(Of MonthCalendar).Count()
+                          End Function)
+        Assert.Equal("07.03.2026|0", text)
+        Assert.Contains(">07&#46;03&#46;2026</text>", Ui.WrittenSvg())
+    End Sub
+
+    <Fact>
+    Public Sub NewResetsTheSymbolTab()
+        Dim state = Ui.Run(Function()
+                               Dim f = Ui.Form
+                               f.tabEditors.SelectedTab = f.tabSymbolEditor
+                               Choose(f.cmboType, "Verkehr")
+                               f.txtK.Text = "frei"
+                               f.GeometryHandler.ForeColor = "#123456"
+                               f.btnCancel.PerformClick()
+                               Return {Utility.GetComboActualId(f.cmboType), Utility.GetComboActualId(f.cmboSymbol), f.txtK.Text, f.GeometryHandler.ForeColor}
+                           End Function)
+        Assert.Equal({"Badges", "Kreis", "", ""}, state)
+    End Sub
+
+End Class
