@@ -10,14 +10,14 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Needs an item selected in cmboStructure03, since its id is read without a null check. Only
     ''' the "ZivilerAufbau" structure opens the BABS regulation; every other structure opens the
-    ''' other regulation. Process.Start opens the path with the program registered for its file type
-    ''' and throws if it cannot be opened.
+    ''' other regulation, both from the data folder. Process.Start opens the path with the program
+    ''' registered for its file type and throws if it cannot be opened.
     ''' </summary>
     Private Sub btnRegl_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRegl.Click
         If CType(cmboStructure03.SelectedItem, ComboItem).id = "ZivilerAufbau" Then
-            System.Diagnostics.Process.Start(My.Settings.ReglementBabsFile)
+            System.Diagnostics.Process.Start(DataFolder & My.Settings.ReglementBabsFile)
         Else
-            System.Diagnostics.Process.Start(My.Settings.Reglement5200203File)
+            System.Diagnostics.Process.Start(DataFolder & My.Settings.Reglement5200203File)
         End If
     End Sub
 
