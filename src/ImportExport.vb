@@ -140,9 +140,11 @@ Public Class ImportExport
             ' logs.
             Dim elements() As String = myGeneratorTag.Split(New Char() {" "c})
             Dim language As String = elements(4)
-            ' Position 4 holds the form id. Its prefix decides which editor tab is selected and
-            ' which field layout is read.
-            If frmMain.GeometryHandler.IsRegl03Prefix(language) Then
+            ' Position 4 holds the form id, or Kartuschen.ID for a military cartouche. Its prefix
+            ' decides which editor tab is selected and which field layout is read.
+            If language = Kartuschen.ID Then
+                Call New Kartuschen().LoadFromImportTag(elements)
+            ElseIf frmMain.GeometryHandler.IsRegl03Prefix(language) Then
                 frmMain.tabEditors.SelectedTab = frmMain.tabRegl5200203
                 LoadRegl03GeneratorTag(elements)
             Else
@@ -251,8 +253,9 @@ Public Class ImportExport
             ''verion <= 1.2 uses indexes
             LoadCompatibilityXML()
             frmMain.LanguageHandler.language = GetId(p_LanguageCompatibilityDict, CInt(strLanguage))
+            myForm = GetId(p_formCompatibilityDict, CInt(myForm))
             SetComboId(frmMain.cmboType, frmMain.GeometryHandler.GetPrefix(myForm))
-            SetComboId(frmMain.cmboForm, GetId(p_formCompatibilityDict, CInt(myForm)))
+            SetComboId(frmMain.cmboForm, myForm)
             SetComboId(frmMain.cmboHierarchy, GetId(p_HierarchyCompatibilityDict, CInt(hierarchy)))
         End If
 

@@ -186,7 +186,7 @@ Public Class SVG
         If frmMain.chkAutomaticScale.Checked Then
             symbolSize = "auto"
         Else
-            symbolSize = "9"
+            symbolSize = frmMain.txtFactor.Text
         End If
         symbol = symbol + symbolSize + " "
         symbol = symbol + CStr(CInt(frmMain.chkDotted.Checked))

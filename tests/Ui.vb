@@ -89,6 +89,31 @@ Public Module Ui
     End Function
 
     ''' <summary>
+    ''' Runs a step that opens a file dialog and answers it as a user does: the file type, the file
+    ''' name, then Save or Open.
+    ''' </summary>
+    Public Sub AnswerFileDialog(fileName As String, typeIndex As Integer, action As Action)
+        Run(Sub()
+                Dim answer As New System.Windows.Forms.Timer With {.Interval = 100}
+                AddHandler answer.Tick, Sub()
+                                            Dim dialog = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(open) open IsNot main AndAlso open.Modal)
+                                            If dialog Is Nothing Then Return
+                                            answer.Stop()
+                                            Dim combos = dialog.Controls.OfType(Of ComboBox).Where(Function(c) c.GetType() Is GetType(ComboBox)).ToList()
+                                            combos(0).SelectedIndex = typeIndex
+                                            combos(1).Text = fileName
+                                            dialog.Controls.OfType(Of Button).First(Function(b) b.Text = "Save" OrElse b.Text = "Open").PerformClick()
+                                        End Sub
+                answer.Start()
+                Try
+                    action()
+                Finally
+                    answer.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
+    ''' <summary>
     ''' The SVG that the last redraw wrote.
     ''' </summary>
     Public Function WrittenSvg() As String
