@@ -387,6 +387,7 @@ Partial Public Class frmMain
         oMenuFile.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Support...", Nothing, New EventHandler(AddressOf MenuSupport))
         oSubMenu.Name = "mnuSupport"
+        oMenuFile.DropDownItems.Add(oSubMenu)
         oMenuStrip.Items.Add(oMenuFile)
 
         oMenuStrip.Dock = DockStyle.Top

@@ -25,11 +25,11 @@ Partial Public Class frmMain
         Dim body As String = LanguageHandler.GetSupportBody
 
         ' The log file is expected in the application directory under the name from
-        ' My.Settings.LogFile.
-        Dim logFileName As String = My.Application.Info.DirectoryPath & "\" & My.Settings.LogFile
+        ' My.Settings.LogFile. A mail link carries no attachment, so its name goes into the body.
+        Dim logFileName As String = IO.Path.Combine(My.Application.Info.DirectoryPath, My.Settings.LogFile)
 
         Try
-
+            Process.Start("mailto:" & My.Settings.HelpMail & "?subject=Support " & My.Application.Info.AssemblyName & " v" & My.Application.Info.Version.ToString & " " & LanguageHandler.language & "&body=" & body & " " & logFileName)
         Catch ex As System.Security.SecurityException
             Logger.Write("Could not send support email (to:" & My.Settings.HelpMail & ";attachment:" & logFileName & "): " & ex.Message, Logger.LEVEL.WARNING)
         End Try
