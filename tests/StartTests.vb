@@ -82,4 +82,22 @@ Public Class StartTests
         Assert.Equal(written, File.GetLastWriteTimeUtc(path))
     End Sub
 
+    <Fact>
+    Public Sub ResizingRefitsThePreviewAndRedraws()
+        Dim result = Ui.Run(Function()
+                                Dim f = Ui.Form
+                                f.tabEditors.SelectedTab = f.tabSymbolEditor
+                                Dim before = File.ReadAllText(f.TempSVGPath)
+                                Dim size = f.Size
+                                f.Size = New System.Drawing.Size(size.Width + 200, size.Height + 100)
+                                GetType(Form).GetMethod("OnResizeEnd", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+                                Dim resized = File.ReadAllText(f.TempSVGPath)
+                                Dim fitted = SymTaZ.SVGPreview.SVGControl.Width = f.RectangleBackground.Width - 2 * SymTaZ.My.MySettings.Default.SVGPreviewMargin
+                                f.Size = size
+                                GetType(Form).GetMethod("OnResizeEnd", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+                                Return {before = resized, fitted, before = File.ReadAllText(f.TempSVGPath)}
+                            End Function)
+        Assert.Equal({False, True, True}, result)
+    End Sub
+
 End Class
