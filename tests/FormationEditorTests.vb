@@ -1,5 +1,3 @@
-Imports SymTaZ
-
 ''' <summary>
 ''' Jobs 3, 4, 5, 11, 15 and 19 on the formation editor (regulation 52.002/03), and the rules they
 ''' rest on.
@@ -7,9 +5,6 @@ Imports SymTaZ
 <Collection("ui")>
 Public Class FormationEditorTests
 
-    Private Shared Sub Choose(combo As ComboBox, id As String)
-        SymbolEditorTests.Choose(combo, id)
-    End Sub
 
     ''' <summary>
     ''' New on the formation tab, then the structure, group and form, then the rest of the steps.
@@ -19,8 +14,8 @@ Public Class FormationEditorTests
                           Dim f = Ui.Form
                           f.tabEditors.SelectedTab = f.tabRegl5200203
                           f.btnCancel.PerformClick()
-                          Choose(f.cmboStructure03, structureId)
-                          Choose(f.cmboForm03, formId)
+                          Ui.Choose(f.cmboStructure03, structureId)
+                          Ui.Choose(f.cmboForm03, formId)
                           setUp(f)
                           f.btnRefresh.PerformClick()
                           Return File.ReadAllText(f.TempSVGPath)
@@ -32,13 +27,13 @@ Public Class FormationEditorTests
     <Fact>
     Public Sub BuildsTheChosenFormationWithItsTextsAtTheirPositions()
         Dim svg = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f)
-                                                                Choose(f.cmboSymbol03, "Panzer")
-                                                                Choose(f.cmboHierarchy03, "Kompanie")
-                                                                Choose(f.cmboCondition03, "zerstoert")
+                                                                Ui.Choose(f.cmboSymbol03, "Panzer")
+                                                                Ui.Choose(f.cmboHierarchy03, "Kompanie")
+                                                                Ui.Choose(f.cmboCondition03, "zerstoert")
                                                                 f.chkStab03.Checked = True
                                                                 f.chkStabFo03.Checked = True
                                                                 f.chkLogFo03.Checked = True
-                                                                Choose(f.cmboRTedge, "ist")
+                                                                Ui.Choose(f.cmboRTedge, "ist")
                                                                 f.txtLT.Text = "LT1"
                                                                 f.txtRB.Text = "RB1"
                                                                 f.txtMB.Text = "MB1"
@@ -60,9 +55,9 @@ Public Class FormationEditorTests
 
     <Fact>
     Public Sub ColourStylesFollowTheAffiliation()
-        Dim background = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Choose(f.cmboColorStyle03, "hintergrundfarbe"))
-        Dim lines = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Choose(f.cmboColorStyle03, "linienfarbe"))
-        Dim enemy = Draw("MilitaerischerAufbau", "MilitaerischerAufbau_Formationen_LandGegner", Sub(f) Choose(f.cmboColorStyle03, "hintergrundfarbe"))
+        Dim background = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Ui.Choose(f.cmboColorStyle03, "hintergrundfarbe"))
+        Dim lines = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Ui.Choose(f.cmboColorStyle03, "linienfarbe"))
+        Dim enemy = Draw("MilitaerischerAufbau", "MilitaerischerAufbau_Formationen_LandGegner", Sub(f) Ui.Choose(f.cmboColorStyle03, "hintergrundfarbe"))
         Assert.Contains("fill=""#80E0FF""", background)
         Assert.Contains("stroke=""#00FFFF""", lines)
         Assert.DoesNotContain("stroke=""#000000""", lines)
@@ -71,7 +66,7 @@ Public Class FormationEditorTests
 
     <Fact>
     Public Sub BabsColourStylesAndTheRegulationButtonFollowTheCivilStructure()
-        Dim svg = Draw("ZivilerAufbau", "ZivilerAufbau_Organisationen_Formation", Sub(f) Choose(f.cmboColorStyleBabs03, "feuerwehr"))
+        Dim svg = Draw("ZivilerAufbau", "ZivilerAufbau_Organisationen_Formation", Sub(f) Ui.Choose(f.cmboColorStyleBabs03, "feuerwehr"))
         Assert.Contains("fill=""#ff0000""", svg)
         Dim shown = Ui.Run(Function()
                                Dim f = Ui.Form
@@ -85,7 +80,7 @@ Public Class FormationEditorTests
     <Fact>
     Public Sub FreeColoursOfAFormationAndTheirReset()
         Dim svg = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f)
-                                                                Choose(f.cmboColorStyle03, "frei")
+                                                                Ui.Choose(f.cmboColorStyle03, "frei")
                                                                 f.GeometryHandler.ForeColor = "#123456"
                                                                 f.GeometryHandler.BackColor = "#654321"
                                                             End Sub)
@@ -104,7 +99,7 @@ Public Class FormationEditorTests
                                  f.tabEditors.SelectedTab = f.tabRegl5200203
                                  Dim texts As New List(Of String)
                                  For Each id In {"ChemischerAufbau", "BiologischerAufbau", "MilitaerischerAufbau"}
-                                     Choose(f.cmboStructure03, id)
+                                     Ui.Choose(f.cmboStructure03, id)
                                      texts.Add(f.txtLM.Text)
                                  Next
                                  Return texts
@@ -128,8 +123,8 @@ Public Class FormationEditorTests
 
     <Fact>
     Public Sub ConditionLayerIsDrawnOnlyWhenDamagedOrDestroyed()
-        Dim damaged = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Choose(f.cmboCondition03, "beschaedigt"))
-        Dim intact = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Choose(f.cmboCondition03, "intakt"))
+        Dim damaged = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Ui.Choose(f.cmboCondition03, "beschaedigt"))
+        Dim intact = Draw("MilitaerischerAufbau", FRIEND_FORM, Sub(f) Ui.Choose(f.cmboCondition03, "intakt"))
         Assert.Contains("d=""M110 190 L290 70""", damaged)
         Assert.DoesNotContain("M110 190 L290 70", intact)
     End Sub
@@ -153,12 +148,12 @@ Public Class FormationEditorTests
         Dim state = Ui.Run(Function()
                                Dim f = Ui.Form
                                f.tabEditors.SelectedTab = f.tabRegl5200203
-                               Choose(f.cmboStructure03, "MilitaerischerAufbau")
-                               Choose(f.cmboForm03, FRIEND_FORM)
+                               Ui.Choose(f.cmboStructure03, "MilitaerischerAufbau")
+                               Ui.Choose(f.cmboForm03, FRIEND_FORM)
                                Dim friendly = f.txtLM.Visible AndAlso f.cmboCondition03.Visible AndAlso f.cmboRTedge.Visible
-                               Choose(f.cmboForm03, "MilitaerischerAufbau_Formationen_LandGegner")
+                               Ui.Choose(f.cmboForm03, "MilitaerischerAufbau_Formationen_LandGegner")
                                Dim enemy = f.txtLM.Visible OrElse f.cmboCondition03.Visible
-                               Choose(f.cmboStructure03, "ZivilerAufbau")
+                               Ui.Choose(f.cmboStructure03, "ZivilerAufbau")
                                Return {friendly.ToString(), enemy.ToString(), f.cmboRTedge.Visible.ToString(),
                                        String.Join(",", f.cmboStructureGroup03.Items.Cast(Of ComboItem).Select(Function(i) i.id)),
                                        String.Join(",", f.cmboForm03.Items.Cast(Of ComboItem).Select(Function(i) i.id))}
@@ -171,7 +166,7 @@ Public Class FormationEditorTests
         Dim found = Ui.Run(Function()
                                Dim f = Ui.Form
                                f.tabEditors.SelectedTab = f.tabRegl5200203
-                               Choose(f.cmboStructure03, "MilitaerischerAufbau")
+                               Ui.Choose(f.cmboStructure03, "MilitaerischerAufbau")
                                f.txtSearch03.Text = "infan"
                                f.btnSearch03.PerformClick()
                                Dim hit = String.Join(",", f.cmboSymbol03.Items.Cast(Of ComboItem).Select(Function(i) i.id))
@@ -189,13 +184,9 @@ Public Class FormationEditorTests
         Dim text = Ui.Run(Function()
                               Dim f = Ui.Form
                               f.tabEditors.SelectedTab = f.tabRegl5200203
-                              Choose(f.cmboStructure03, "MilitaerischerAufbau")
-                              Dim dateMenu = CType(CType(f.MainMenuStrip.Items("mnuSettings"), ToolStripMenuItem).DropDownItems("mnuDateFormat"), ToolStripMenuItem)
-                              dateMenu.DropDownItems("dd.MM.yy").PerformClick()
-                              f.btnDate03.PerformClick()
-                              Dim calendar = f.btnDate03.Parent.Controls.OfType(Of MonthCalendar).Single()
-                              calendar.SetDate(New Date(2025, 11, 30))
-                              GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(calendar, {New DateRangeEventArgs(calendar.SelectionStart, calendar.SelectionEnd)})
+                              Ui.Choose(f.cmboStructure03, "MilitaerischerAufbau")
+                              Ui.MenuItem("mnuSettings", "mnuDateFormat", "dd.MM.yy").PerformClick()
+                              Ui.PickDate(f.btnDate03, New Date(2025, 11, 30))
                               Return f.txtLTedge.Text
                           End Function)
         Assert.Equal("30.11.25", text)
@@ -207,7 +198,7 @@ Public Class FormationEditorTests
         Dim state = Ui.Run(Function()
                                Dim f = Ui.Form
                                f.tabEditors.SelectedTab = f.tabRegl5200203
-                               Choose(f.cmboStructure03, "MilitaerischerAufbau")
+                               Ui.Choose(f.cmboStructure03, "MilitaerischerAufbau")
                                f.chkLogFo03.Checked = True
                                f.txtRM.Text = "RM1"
                                f.btnCancel.PerformClick()

@@ -1,18 +1,8 @@
-Imports SymTaZ
-
 ''' <summary>
 ''' Jobs 16, 17 and 18: the languages, the overview window and the Help menu.
 ''' </summary>
 <Collection("ui")>
 Public Class LanguageHelpOverviewTests
-
-    Private Shared Function MenuItem(ParamArray path As String()) As ToolStripMenuItem
-        Dim item = CType(Ui.Form.MainMenuStrip.Items(path(0)), ToolStripMenuItem)
-        For Each name In path.Skip(1)
-            item = CType(item.DropDownItems(name), ToolStripMenuItem)
-        Next
-        Return item
-    End Function
 
     <Fact>
     Public Sub EachLanguageTranslatesMenusTabsLabelsListsAndHints()
@@ -25,10 +15,10 @@ Public Class LanguageHelpOverviewTests
             Dim texts = Ui.Run(Function()
                                    Dim f = Ui.Form
                                    f.tabEditors.SelectedTab = f.tabRegl5200203
-                                   SymbolEditorTests.Choose(f.cmboStructure03, "MilitaerischerAufbau")
-                                   MenuItem("mnuSettings", "mnuLanguages", language.Key).PerformClick()
+                                   Ui.Choose(f.cmboStructure03, "MilitaerischerAufbau")
+                                   Ui.MenuItem("mnuSettings", "mnuLanguages", language.Key).PerformClick()
                                    Dim badges = f.cmboType.Items.Cast(Of ComboItem).First(Function(i) i.id = "Badges")
-                                   Return {MenuItem("mnuFile").Text, f.tabSymbolEditor.Text, f.lblCmboForm.Text, badges.Translation, f.txtLT.Label, MenuItem("mnuMainHelp", "mnuHelp").Text}
+                                   Return {Ui.MenuItem("mnuFile").Text, f.tabSymbolEditor.Text, f.lblCmboForm.Text, badges.Translation, f.txtLT.Label, Ui.MenuItem("mnuMainHelp", "mnuHelp").Text}
                                End Function)
             Assert.Equal(language.Value, texts)
             Assert.Equal(language.Key, Ui.Run(Function() SymTaZ.My.MySettings.Default.Language))
@@ -40,9 +30,9 @@ Public Class LanguageHelpOverviewTests
         Dim labels = Ui.Run(Function()
                                 Dim f = Ui.Form
                                 f.tabEditors.SelectedTab = f.tabRegl5200203
-                                SymbolEditorTests.Choose(f.cmboStructure03, "ZivilerAufbau")
+                                Ui.Choose(f.cmboStructure03, "ZivilerAufbau")
                                 Dim civil = f.txtLT.Label
-                                SymbolEditorTests.Choose(f.cmboStructure03, "MilitaerischerAufbau")
+                                Ui.Choose(f.cmboStructure03, "MilitaerischerAufbau")
                                 Return {civil, f.txtLT.Label}
                             End Function)
         Assert.Equal({"Ort", "Höhe / Tiefe / Ort"}, labels)
@@ -52,14 +42,14 @@ Public Class LanguageHelpOverviewTests
     Public Sub TheChosenLanguageIsSavedForTheNextStart()
         Try
             Ui.Run(Sub()
-                       MenuItem("mnuSettings", "mnuLanguages", "it").PerformClick()
+                       Ui.MenuItem("mnuSettings", "mnuLanguages", "it").PerformClick()
                        SymTaZ.My.MySettings.Default.Save()
                        SymTaZ.My.MySettings.Default.Reload()
                    End Sub)
             Assert.Equal("it", Ui.Run(Function() SymTaZ.My.MySettings.Default.Language))
         Finally
             Ui.Run(Sub()
-                       MenuItem("mnuSettings", "mnuLanguages", "de").PerformClick()
+                       Ui.MenuItem("mnuSettings", "mnuLanguages", "de").PerformClick()
                        SymTaZ.My.MySettings.Default.Save()
                    End Sub)
         End Try
@@ -70,8 +60,8 @@ Public Class LanguageHelpOverviewTests
         Dim file = Ui.Run(Function()
                               Dim f = Ui.Form
                               f.tabEditors.SelectedTab = f.tabSymbolEditor
-                              SymbolEditorTests.Choose(f.cmboType, "Armee95")
-                              MenuItem("mnuMainPreview", "mnuPreview").PerformClick()
+                              Ui.Choose(f.cmboType, "Armee95")
+                              Ui.MenuItem("mnuMainPreview", "mnuPreview").PerformClick()
                               Return Path.Combine(Utility.GetApplicationPath(), SymTaZ.My.MySettings.Default.TempPreviewSVG)
                           End Function)
         Dim armee = System.IO.File.ReadAllText(file)
@@ -81,7 +71,7 @@ Public Class LanguageHelpOverviewTests
         Dim followed = Ui.Run(Function()
                                   SymTaZ.My.MyProject.Forms.frmSymOverview.Width = 200
                                   Dim narrow = System.IO.File.ReadAllText(file)
-                                  SymbolEditorTests.Choose(Ui.Form.cmboType, "Verkehr")
+                                  Ui.Choose(Ui.Form.cmboType, "Verkehr")
                                   Return {narrow, System.IO.File.ReadAllText(file)}
                               End Function)
         Assert.NotEqual(armee, followed(0))
@@ -95,25 +85,25 @@ Public Class LanguageHelpOverviewTests
     Public Sub OtherTabsHaveNoOverview()
         Dim dialogs = Ui.AnswerDialogs(Sub()
                                            Ui.Form.tabEditors.SelectedTab = Ui.Form.tabPersBergUebersicht
-                                           MenuItem("mnuMainPreview", "mnuPreview").PerformClick()
+                                           Ui.MenuItem("mnuMainPreview", "mnuPreview").PerformClick()
                                        End Sub)
         Assert.Equal({"Sorry: OK"}, dialogs)
     End Sub
 
     <Fact>
     Public Sub HelpSaysThereIsNoHelpFileAndAboutAndSourceShowTheirDialogs()
-        Dim help = Ui.AnswerDialogs(Sub() MenuItem("mnuMainHelp", "mnuHelp").PerformClick())
+        Dim help = Ui.AnswerDialogs(Sub() Ui.MenuItem("mnuMainHelp", "mnuHelp").PerformClick())
         Assert.Equal({"Sorry: OK"}, help)
-        Dim about = Ui.AnswerDialogs(Sub() MenuItem("mnuMainHelp", "mnuAbout").PerformClick())
+        Dim about = Ui.AnswerDialogs(Sub() Ui.MenuItem("mnuMainHelp", "mnuAbout").PerformClick())
         Assert.Contains("Version 4.0.0.0", about.Single())
-        Dim source = Ui.AnswerDialogs(Sub() MenuItem("mnuMainHelp", "mnuSource").PerformClick())
+        Dim source = Ui.AnswerDialogs(Sub() Ui.MenuItem("mnuMainHelp", "mnuSource").PerformClick())
         Assert.Contains("Reglement_52_002_03.pdf", source.Single())
     End Sub
 
     <Fact>
     Public Sub RegisterAndSupportStartAMailWhichNoProgramAnswersHere()
         For Each item In {"mnuRegister", "mnuSupport"}
-            Dim thrown = Record.Exception(Sub() Ui.Run(Sub() MenuItem("mnuMainHelp", item).PerformClick()))
+            Dim thrown = Record.Exception(Sub() Ui.Run(Sub() Ui.MenuItem("mnuMainHelp", item).PerformClick()))
             Assert.IsType(Of System.ComponentModel.Win32Exception)(thrown.GetBaseException())
         Next
     End Sub

@@ -90,11 +90,11 @@ Public Class StartTests
                                 Dim before = File.ReadAllText(f.TempSVGPath)
                                 Dim size = f.Size
                                 f.Size = New System.Drawing.Size(size.Width + 200, size.Height + 100)
-                                GetType(Form).GetMethod("OnResizeEnd", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+                                Ui.Raise(f, GetType(Form), "OnResizeEnd", EventArgs.Empty)
                                 Dim resized = File.ReadAllText(f.TempSVGPath)
                                 Dim fitted = SymTaZ.SVGPreview.SVGControl.Width = f.RectangleBackground.Width - 2 * SymTaZ.My.MySettings.Default.SVGPreviewMargin
                                 f.Size = size
-                                GetType(Form).GetMethod("OnResizeEnd", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {EventArgs.Empty})
+                                Ui.Raise(f, GetType(Form), "OnResizeEnd", EventArgs.Empty)
                                 Return {before = resized, fitted, before = File.ReadAllText(f.TempSVGPath)}
                             End Function)
         Assert.Equal({False, True, True}, result)

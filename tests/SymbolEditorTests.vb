@@ -1,18 +1,8 @@
-Imports SymTaZ
-
 ''' <summary>
 ''' Jobs 2, 3, 5, 6, 7, 11 and 15 on the symbol editor, and the rules they rest on.
 ''' </summary>
 <Collection("ui")>
 Public Class SymbolEditorTests
-
-    ''' <summary>
-    ''' Selects the symbol tab and an entry of a list by id, as a user picks it.
-    ''' </summary>
-    Friend Shared Sub Choose(combo As ComboBox, id As String)
-        Dim item = combo.Items.Cast(Of ComboItem).First(Function(i) i.id = id)
-        combo.SelectedItem = item
-    End Sub
 
     Private Shared Function Draw(setUp As Action(Of frmMain)) As String
         Return Ui.Run(Function()
@@ -28,9 +18,9 @@ Public Class SymbolEditorTests
     <Fact>
     Public Sub BuildsTheChosenSymbolWithHierarchyStaffAndTexts()
         Dim svg = Draw(Sub(f)
-                           Choose(f.cmboType, "Armee95")
-                           Choose(f.cmboSymbol, "Panzer")
-                           Choose(f.cmboHierarchy, "Kompanie")
+                           Ui.Choose(f.cmboType, "Armee95")
+                           Ui.Choose(f.cmboSymbol, "Panzer")
+                           Ui.Choose(f.cmboHierarchy, "Kompanie")
                            f.chkStab.Checked = True
                            f.txtD.Text = "(+)"
                            f.txtE.Text = "CH"
@@ -55,7 +45,7 @@ Public Class SymbolEditorTests
     <Fact>
     Public Sub PlannedDrawsTheDashedBorderAndStaff()
         Dim svg = Draw(Sub(f)
-                           Choose(f.cmboType, "Armee95")
+                           Ui.Choose(f.cmboType, "Armee95")
                            f.chkStab.Checked = True
                            f.chkDotted.Checked = True
                        End Sub)
@@ -65,9 +55,9 @@ Public Class SymbolEditorTests
 
     <Fact>
     Public Sub CamouflageSwapsToTheTarnFileOfABadgesForm()
-        Dim plain = Draw(Sub(f) Choose(f.cmboType, "Badges"))
+        Dim plain = Draw(Sub(f) Ui.Choose(f.cmboType, "Badges"))
         Dim tarn = Draw(Sub(f)
-                            Choose(f.cmboType, "Badges")
+                            Ui.Choose(f.cmboType, "Badges")
                             f.chkTarn.Checked = True
                         End Sub)
         Assert.Contains("#c00000", plain)
@@ -80,7 +70,7 @@ Public Class SymbolEditorTests
         Dim lists = Ui.Run(Function()
                                Dim f = Ui.Form
                                f.tabEditors.SelectedTab = f.tabSymbolEditor
-                               Choose(f.cmboType, "Armee95")
+                               Ui.Choose(f.cmboType, "Armee95")
                                Return {f.cmboHierarchy.Items.Cast(Of ComboItem).Select(Function(i) i.id).ToList(),
                                        f.cmboSymbol.Items.Cast(Of ComboItem).Select(Function(i) i.id).ToList()}
                            End Function)
@@ -93,9 +83,9 @@ Public Class SymbolEditorTests
         Dim shown = Ui.Run(Function()
                                Dim f = Ui.Form
                                f.tabEditors.SelectedTab = f.tabSymbolEditor
-                               Choose(f.cmboType, "Armee95")
+                               Ui.Choose(f.cmboType, "Armee95")
                                Dim armee = f.txtG.Visible AndAlso f.cmboHierarchy.Visible
-                               Choose(f.cmboType, "Badges")
+                               Ui.Choose(f.cmboType, "Badges")
                                Return {armee, f.txtG.Visible, f.cmboHierarchy.Visible, f.chkTarn.Visible}
                            End Function)
         Assert.Equal({True, False, False, True}, shown)
@@ -104,7 +94,7 @@ Public Class SymbolEditorTests
     <Fact>
     Public Sub FreeColoursRecolourAndFillAndResetClearsThem()
         Dim svg = Draw(Sub(f)
-                           Choose(f.cmboType, "Armee95")
+                           Ui.Choose(f.cmboType, "Armee95")
                            f.GeometryHandler.ForeColor = "#FF0000"
                            f.GeometryHandler.BackColor = "#00FF00"
                        End Sub)
@@ -122,7 +112,7 @@ Public Class SymbolEditorTests
     <Fact>
     Public Sub ABackColourEqualToTheForeColourIsRefused()
         Dim svg = Draw(Sub(f)
-                           Choose(f.cmboType, "Armee95")
+                           Ui.Choose(f.cmboType, "Armee95")
                            f.GeometryHandler.ForeColor = "#FF0000"
                            f.GeometryHandler.BackColor = "#FF0000"
                        End Sub)
@@ -133,7 +123,7 @@ Public Class SymbolEditorTests
     <Fact>
     Public Sub TheBlackTypeRecoloursItsBlackStrokes()
         Dim svg = Draw(Sub(f)
-                           Choose(f.cmboType, "Verkehr")
+                           Ui.Choose(f.cmboType, "Verkehr")
                            f.GeometryHandler.ForeColor = "#123456"
                        End Sub)
         Assert.Contains("stroke=""#123456""", svg)
@@ -154,9 +144,9 @@ Public Class SymbolEditorTests
         Assert.Contains("scale(200)", Ui.WrittenSvg())
         Dim refused = Ui.Run(Function()
                                  Dim key As New KeyEventArgs(Keys.A)
-                                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ui.Form.txtFactor, {key})
+                                 Ui.Raise(Ui.Form.txtFactor, GetType(Control), "OnKeyDown", key)
                                  Dim digit As New KeyEventArgs(Keys.D5)
-                                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Ui.Form.txtFactor, {digit})
+                                 Ui.Raise(Ui.Form.txtFactor, GetType(Control), "OnKeyDown", digit)
                                  Return {key.SuppressKeyPress, digit.SuppressKeyPress}
                              End Function)
         Assert.Equal({True, False}, refused)
@@ -168,13 +158,12 @@ Public Class SymbolEditorTests
         Dim svg = Ui.Run(Function()
                              Dim f = Ui.Form
                              f.tabEditors.SelectedTab = f.tabSymbolEditor
-                             Dim scaleMenu = CType(CType(f.MainMenuStrip.Items("mnuSettings"), ToolStripMenuItem).DropDownItems("mnuScale"), ToolStripMenuItem)
-                             scaleMenu.DropDownItems("3").PerformClick()
+                             Ui.MenuItem("mnuSettings", "mnuScale", "3").PerformClick()
                              Return File.ReadAllText(f.TempSVGPath)
                          End Function)
         Assert.Contains("scale(3)", svg)
         Assert.Equal({"3", "3.00", "False"}, Ui.Run(Function() {SymTaZ.My.MySettings.Default.Scale, Ui.Form.txtFactor.Text, Ui.Form.chkAutomaticScale.Checked.ToString()}))
-        Ui.Run(Sub() CType(CType(Ui.Form.MainMenuStrip.Items("mnuSettings"), ToolStripMenuItem).DropDownItems("mnuScale"), ToolStripMenuItem).DropDownItems("auto").PerformClick())
+        Ui.Run(Sub() Ui.MenuItem("mnuSettings", "mnuScale", "auto").PerformClick())
     End Sub
 
     <Fact>
@@ -190,7 +179,7 @@ Public Class SymbolEditorTests
         Dim found = Ui.Run(Function()
                                Dim f = Ui.Form
                                f.tabEditors.SelectedTab = f.tabSymbolEditor
-                               Choose(f.cmboType, "Armee95")
+                               Ui.Choose(f.cmboType, "Armee95")
                                f.txtSearch.Text = "panz"
                                f.btnSearch.PerformClick()
                                Dim hit = String.Join(",", f.cmboSymbol.Items.Cast(Of ComboItem).Select(Function(i) i.id))
@@ -208,13 +197,9 @@ Public Class SymbolEditorTests
         Dim text = Ui.Run(Function()
                               Dim f = Ui.Form
                               f.tabEditors.SelectedTab = f.tabSymbolEditor
-                              Choose(f.cmboType, "Armee95")
-                              Dim dateMenu = CType(CType(f.MainMenuStrip.Items("mnuSettings"), ToolStripMenuItem).DropDownItems("mnuDateFormat"), ToolStripMenuItem)
-                              dateMenu.DropDownItems("dd.MM.yyyy").PerformClick()
-                              f.btnDate.PerformClick()
-                              Dim calendar = f.btnDate.Parent.Controls.OfType(Of MonthCalendar).Single()
-                              calendar.SetDate(New Date(2026, 3, 7))
-                              GetType(MonthCalendar).GetMethod("OnDateSelected", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(calendar, {New DateRangeEventArgs(calendar.SelectionStart, calendar.SelectionEnd)})
+                              Ui.Choose(f.cmboType, "Armee95")
+                              Ui.MenuItem("mnuSettings", "mnuDateFormat", "dd.MM.yyyy").PerformClick()
+                              Ui.PickDate(f.btnDate, New Date(2026, 3, 7))
                               Return f.txtG.Text & "|" & f.btnDate.Parent.Controls.OfType(Of MonthCalendar).Count()
                           End Function)
         Assert.Equal("07.03.2026|0", text)
@@ -226,7 +211,7 @@ Public Class SymbolEditorTests
         Dim state = Ui.Run(Function()
                                Dim f = Ui.Form
                                f.tabEditors.SelectedTab = f.tabSymbolEditor
-                               Choose(f.cmboType, "Verkehr")
+                               Ui.Choose(f.cmboType, "Verkehr")
                                f.txtK.Text = "frei"
                                f.GeometryHandler.ForeColor = "#123456"
                                f.btnCancel.PerformClick()

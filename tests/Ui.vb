@@ -1,7 +1,3 @@
-Imports System.Linq
-Imports System.Reflection
-Imports System.Threading
-
 ''' <summary>
 ''' Runs the program's own main window on one UI thread, as the program does: its default instance,
 ''' shown once (Load), with a message loop. Tests hand their steps to that thread.
@@ -56,10 +52,39 @@ Public Module Ui
     End Function
 
     ''' <summary>
-    ''' Raises a control's KeyUp as a key typed into it does.
+    ''' Raises an event of a control as the user's input does, through its protected On… method.
     ''' </summary>
+    Public Sub Raise(target As Object, declaringType As Type, method As String, e As EventArgs)
+        declaringType.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
     Public Sub KeyUp(control As Control, key As Keys)
-        GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(control, {New KeyEventArgs(key)})
+        Raise(control, GetType(Control), "OnKeyUp", New KeyEventArgs(key))
+    End Sub
+
+    ''' <summary>
+    ''' Picks an entry of a list by its id, as a user picks it.
+    ''' </summary>
+    Public Sub Choose(combo As ComboBox, id As String)
+        combo.SelectedItem = combo.Items.Cast(Of SymTaZ.ComboItem).First(Function(i) i.id = id)
+    End Sub
+
+    Public Function MenuItem(ParamArray path As String()) As ToolStripMenuItem
+        Dim item = CType(Form.MainMenuStrip.Items(path(0)), ToolStripMenuItem)
+        For Each name In path.Skip(1)
+            item = CType(item.DropDownItems(name), ToolStripMenuItem)
+        Next
+        Return item
+    End Function
+
+    ''' <summary>
+    ''' Opens the calendar of a date button and picks a day in it.
+    ''' </summary>
+    Public Sub PickDate(button As Button, day As Date)
+        button.PerformClick()
+        Dim calendar = button.Parent.Controls.OfType(Of MonthCalendar).Single()
+        calendar.SetDate(day)
+        Raise(calendar, GetType(MonthCalendar), "OnDateSelected", New DateRangeEventArgs(day, day))
     End Sub
 
     ''' <summary>
