@@ -174,11 +174,10 @@ Partial Public Class frmMain
         SetChecked(e)
         UdpateScaleFactor(My.Settings.Scale)
         LanguageHandler.TranslateInterface()
-        UpdateReglButton()
         p_formCreated = True
 
         ReadyToDisplay = True
-        RefreshDisplay()
+        tabEditors_SelectedIndexChanged(tabEditors, e)
     End Sub
 
     ''' <summary>
@@ -253,9 +252,29 @@ Partial Public Class frmMain
         RefreshDisplay()
     End Sub
 
+    ''' <summary>
+    ''' The two editors' scale fields, and the symbol margin and formation count, lie at the same
+    ''' places: the entered editor's show. Its form is loaded again, so its colour, colour buttons
+    ''' and overview are its own.
+    ''' </summary>
     Private Sub tabEditors_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles tabEditors.SelectedIndexChanged, kartTabEditor.SelectedIndexChanged, babsTab.SelectedIndexChanged
         UpdateReglButton()
-        RefreshDisplay()
+        Dim symbolEditor As Boolean = tabEditors.SelectedTab Is tabSymbolEditor
+        If symbolEditor OrElse tabEditors.SelectedTab Is tabRegl5200203 Then
+            For Each control As Control In {scaleBar, txtFactor, nmrSymbolMargin, lblSymbolMargin}
+                control.Visible = symbolEditor
+            Next
+            For Each control As Control In {scaleBar03, txtFactor03, nmrAddForm03, lblNmrAddForm03}
+                control.Visible = Not symbolEditor
+            Next
+        End If
+        If symbolEditor Then
+            cmboForm_SelectedIndexChanged(cmboForm, e)
+        ElseIf tabEditors.SelectedTab Is tabRegl5200203 Then
+            cmboForm03_SelectedIndexChanged(cmboForm03, e)
+        Else
+            RefreshDisplay()
+        End If
     End Sub
 
 End Class

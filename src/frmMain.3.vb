@@ -641,7 +641,7 @@ Partial Public Class frmMain
             Me.txtMB.Clear()
             Me.txtMunderB.Clear()
             Me.nmrVertikalFreitext03.Value = 0D
-            Me.rdoCenter03.Select()
+            Me.rdoCenter03.Checked = True
             Me.cmboRTedge.SelectedIndex = 0
             Me.txtRT.Clear()
             Me.txtRM.Clear()
@@ -665,7 +665,7 @@ Partial Public Class frmMain
             Me.txtF.Clear()
             Me.txtK.Clear()
             Me.nmrVertikalFreitext.Value = 0D
-            Me.rdoCenter.Select()
+            Me.rdoCenter.Checked = True
             Me.chkDotted.Checked = False
             Me.chkStab.Checked = False
             Me.chkAutomaticScale.Checked = True

@@ -201,10 +201,11 @@ Public Class FormationEditorTests
                                Ui.Choose(f.cmboStructure03, "MilitaerischerAufbau")
                                f.chkLogFo03.Checked = True
                                f.txtRM.Text = "RM1"
+                               f.rdoRight03.Checked = True
                                f.btnCancel.PerformClick()
-                               Return {Utility.GetComboActualId(f.cmboStructure03), f.chkLogFo03.Checked.ToString(), f.txtRM.Text, f.txtLM.Text}
+                               Return {Utility.GetComboActualId(f.cmboStructure03), f.chkLogFo03.Checked.ToString(), f.txtRM.Text, f.txtLM.Text, f.rdoCenter03.Checked.ToString()}
                            End Function)
-        Assert.Equal({"BiologischerAufbau", "False", "", ""}, state)
+        Assert.Equal({"BiologischerAufbau", "False", "", "", "True"}, state)
     End Sub
 
 End Class

@@ -82,6 +82,24 @@ Public Class LanguageHelpOverviewTests
     End Sub
 
     <Fact>
+    Public Sub OverviewIsOneSvgSizedToTheWindowOnBothEditors()
+        For Each page In {"tabSymbolEditor", "tabRegl5200203"}
+            Dim result = Ui.Run(Function()
+                                    Dim f = Ui.Form
+                                    f.tabEditors.SelectedTab = f.tabEditors.TabPages(page)
+                                    Ui.MenuItem("mnuMainPreview", "mnuPreview").PerformClick()
+                                    Dim overview = SymTaZ.My.MyProject.Forms.frmSymOverview
+                                    Dim doc As New Xml.XmlDocument With {.XmlResolver = Nothing}
+                                    doc.Load(Path.Combine(Utility.GetApplicationPath(), SymTaZ.My.MySettings.Default.TempPreviewSVG))
+                                    Dim width = overview.webrSymOverview.Width - SymTaZ.My.MySettings.Default.Explorer_Svg_Offset
+                                    overview.Close()
+                                    Return {width & "px", doc.DocumentElement.GetAttribute("width")}
+                                End Function)
+            Assert.Equal(result(0), result(1))
+        Next
+    End Sub
+
+    <Fact>
     Public Sub OtherTabsHaveNoOverview()
         Dim dialogs = Ui.AnswerDialogs(Sub()
                                            Ui.Form.tabEditors.SelectedTab = Ui.Form.tabPersBergUebersicht

@@ -131,6 +131,38 @@ Public Class SymbolEditorTests
     End Sub
 
     <Fact>
+    Public Sub EachEditorShowsItsOwnScaleAndMarginFields()
+        Dim found = Ui.Run(Function()
+                               Dim f = Ui.Form
+                               Dim atPlace = Function(c As Control) c.Parent.GetChildAtPoint(c.Location + New System.Drawing.Size(2, 2), GetChildAtPointSkip.Invisible)
+                               f.tabEditors.SelectedTab = f.tabRegl5200203
+                               Dim formation = {atPlace(f.scaleBar03), atPlace(f.txtFactor03), atPlace(f.nmrAddForm03)}
+                               f.tabEditors.SelectedTab = f.tabSymbolEditor
+                               Return formation.Concat({atPlace(f.scaleBar), atPlace(f.txtFactor), atPlace(f.nmrSymbolMargin)}).ToArray()
+                           End Function)
+        Dim main = Ui.Form
+        Assert.Equal(New Control() {main.scaleBar03, main.txtFactor03, main.nmrAddForm03, main.scaleBar, main.txtFactor, main.nmrSymbolMargin}, found)
+    End Sub
+
+    <Fact>
+    Public Sub ASymbolKeepsItsColourAndButtonsAfterTheFormationTab()
+        Dim svg = Draw(Sub(f)
+                           Ui.Choose(f.cmboType, "Armee95")
+                           f.tabEditors.SelectedTab = f.tabRegl5200203
+                           Ui.Choose(f.cmboStructure03, "ChemischerAufbau")
+                           f.tabEditors.SelectedTab = f.tabSymbolEditor
+                           f.GeometryHandler.ForeColor = "#FF0000"
+                       End Sub)
+        Assert.DoesNotContain("stroke=""#0000ff""", svg)
+        Assert.True(Ui.Run(Function() Ui.Form.btnChangeForeColor.Visible))
+        Dim badges = Draw(Sub(f)
+                              f.tabEditors.SelectedTab = f.tabRegl5200203
+                              f.tabEditors.SelectedTab = f.tabSymbolEditor
+                          End Sub)
+        Assert.Contains("fill:#c00000}", badges)
+    End Sub
+
+    <Fact>
     Public Sub ManualScaleFollowsTheFactorTextAndCapsItAt200()
         Dim dialogs = Ui.AnswerDialogs(Sub()
                                            Dim f = Ui.Form
@@ -214,10 +246,11 @@ Public Class SymbolEditorTests
                                Ui.Choose(f.cmboType, "Verkehr")
                                f.txtK.Text = "frei"
                                f.GeometryHandler.ForeColor = "#123456"
+                               f.rdoRight.Checked = True
                                f.btnCancel.PerformClick()
-                               Return {Utility.GetComboActualId(f.cmboType), Utility.GetComboActualId(f.cmboSymbol), f.txtK.Text, f.GeometryHandler.ForeColor}
+                               Return {Utility.GetComboActualId(f.cmboType), Utility.GetComboActualId(f.cmboSymbol), f.txtK.Text, f.GeometryHandler.ForeColor, f.rdoCenter.Checked.ToString()}
                            End Function)
-        Assert.Equal({"Badges", "Kreis", "", ""}, state)
+        Assert.Equal({"Badges", "Kreis", "", "", "True"}, state)
     End Sub
 
 End Class
