@@ -22,6 +22,7 @@ Public Class Kartuschen
             frmMain.LanguageHandler.TranslateInterface()
             frmMain.LanguageHandler.TranslateGeometry()
             frmMain.tabEditors.SelectedTab = frmMain.tabKartuschenEditor
+            frmMain.kartTabEditor.SelectedTab = frmMain.kartMilTab
             frmMain.txtUebungsDatum.Text = Decode(elements(5))
             frmMain.txtUebungsOrganisation.Text = Decode(elements(6))
             frmMain.txtKursBezeichnung.Text = Decode(elements(7))

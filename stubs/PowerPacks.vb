@@ -1,5 +1,5 @@
 ' Stand-in for Microsoft.VisualBasic.PowerPacks (not to be had here): the shape classes the
-' designer sets, with a container that draws its lines and rectangles.
+' designer sets, with a container that draws its lines and rectangles behind the other controls.
 Namespace Global.Microsoft.VisualBasic.PowerPacks
 
     Public Enum FillStyle
@@ -54,6 +54,18 @@ Namespace Global.Microsoft.VisualBasic.PowerPacks
         Inherits UserControl
 
         Public ReadOnly Property Shapes As New List(Of Shape)
+
+        ''' <summary>
+        ''' The shapes lie behind the page's other controls: the container stays last in its
+        ''' parent's z-order, also when controls are added after it.
+        ''' </summary>
+        Protected Overrides Sub OnParentChanged(e As EventArgs)
+            MyBase.OnParentChanged(e)
+            If Parent IsNot Nothing Then
+                AddHandler Parent.ControlAdded, Sub() SendToBack()
+                SendToBack()
+            End If
+        End Sub
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             MyBase.OnPaint(e)

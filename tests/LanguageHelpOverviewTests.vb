@@ -39,6 +39,23 @@ Public Class LanguageHelpOverviewTests
     End Sub
 
     <Fact>
+    Public Sub BabsPresetTextsFollowTheLanguage()
+        Dim svg = Ui.Run(Function()
+                             Dim f = Ui.Form
+                             f.tabEditors.SelectedTab = f.tabKartuschenEditor
+                             f.kartTabEditor.SelectedTab = f.kartBabsTab
+                             f.babsTab.SelectedTab = f.babsFuehrungsTab
+                             Ui.MenuItem("mnuSettings", "mnuLanguages", "it").PerformClick()
+                             f.btnRefresh.PerformClick()
+                             Dim italian = File.ReadAllText(f.TempSVGPath)
+                             Ui.MenuItem("mnuSettings", "mnuLanguages", "de").PerformClick()
+                             Return italian
+                         End Function)
+        Assert.Contains(Utility.Convert("Carta di condotta"), svg)
+        Assert.DoesNotContain(Utility.Convert("Führungskarte"), svg)
+    End Sub
+
+    <Fact>
     Public Sub TheChosenLanguageIsSavedForTheNextStart()
         Try
             Ui.Run(Sub()

@@ -39,7 +39,9 @@ Public Class StartTests
         Dim f = Ui.Form
         Assert.Contains(">FuehrungX<", TypeAndRefresh(f.tabKartuschenEditor, f.babsFuehrungsTab, f.txtStabBabsFuehrung, "FuehrungX"))
         Assert.Contains(">NachrichtenX<", TypeAndRefresh(f.tabKartuschenEditor, f.babsNachrichtenTab, f.txtStabBabsNachrichten, "NachrichtenX"))
+        Assert.Same(f.txtStabBabsNachrichten, Ui.Run(Function() Ui.ClickedAt(f.txtStabBabsNachrichten)))
         Dim diverse = TypeAndRefresh(f.tabKartuschenEditor, f.babsDiverseTab, f.txtStabBabsDiv, "DiverseX")
+        Assert.Same(f.txtStabBabsDiv, Ui.Run(Function() Ui.ClickedAt(f.txtStabBabsDiv)))
         Assert.Contains(">DiverseX<", diverse)
         Assert.DoesNotContain("NachrichtenX", diverse)
     End Sub

@@ -134,11 +134,10 @@ Public Class SymbolEditorTests
     Public Sub EachEditorShowsItsOwnScaleAndMarginFields()
         Dim found = Ui.Run(Function()
                                Dim f = Ui.Form
-                               Dim atPlace = Function(c As Control) c.Parent.GetChildAtPoint(c.Location + New System.Drawing.Size(2, 2), GetChildAtPointSkip.Invisible)
                                f.tabEditors.SelectedTab = f.tabRegl5200203
-                               Dim formation = {atPlace(f.scaleBar03), atPlace(f.txtFactor03), atPlace(f.nmrAddForm03)}
+                               Dim formation = {Ui.ClickedAt(f.scaleBar03), Ui.ClickedAt(f.txtFactor03), Ui.ClickedAt(f.nmrAddForm03)}
                                f.tabEditors.SelectedTab = f.tabSymbolEditor
-                               Return formation.Concat({atPlace(f.scaleBar), atPlace(f.txtFactor), atPlace(f.nmrSymbolMargin)}).ToArray()
+                               Return formation.Concat({Ui.ClickedAt(f.scaleBar), Ui.ClickedAt(f.txtFactor), Ui.ClickedAt(f.nmrSymbolMargin)}).ToArray()
                            End Function)
         Dim main = Ui.Form
         Assert.Equal(New Control() {main.scaleBar03, main.txtFactor03, main.nmrAddForm03, main.scaleBar, main.txtFactor, main.nmrSymbolMargin}, found)

@@ -58,6 +58,13 @@ Public Module Ui
         declaringType.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
     End Sub
 
+    ''' <summary>
+    ''' The control that a click at a control's place reaches: itself, unless another one covers it.
+    ''' </summary>
+    Public Function ClickedAt(control As Control) As Control
+        Return control.Parent.GetChildAtPoint(control.Location + New System.Drawing.Size(2, 2), GetChildAtPointSkip.Invisible)
+    End Function
+
     Public Sub KeyUp(control As Control, key As Keys)
         Raise(control, GetType(Control), "OnKeyUp", New KeyEventArgs(key))
     End Sub
