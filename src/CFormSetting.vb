@@ -72,9 +72,8 @@ Public Class CFormSetting
             Dim myNode2 As XmlNode
             Dim myValue As String
             For Each myNode2 In myNodeList2
-                ' InnerXml is taken raw, so an id containing an entity stays escaped, e.g.
-                ' "A&amp;B".
-                myValue = myNode2.InnerXml
+                ' InnerText unescapes the id, so "A&amp;B" in the file gives "A&B".
+                myValue = myNode2.InnerText
                 ' Empty ids and repeated ids are skipped. Comparison is ordinal and
                 ' case-sensitive.
                 If Not String.IsNullOrEmpty(myValue) AndAlso Not myList.Contains(myValue) Then

@@ -88,7 +88,7 @@ Public Class CFormSetting03
             Dim myNode2 As XmlNode
             Dim myValue As String
             For Each myNode2 In myNodeList2
-                myValue = myNode2.InnerXml
+                myValue = myNode2.InnerText
                 If Not String.IsNullOrEmpty(myValue) AndAlso Not myList.Contains(myValue) Then
                     myList.Add(myValue)
                 End If
@@ -142,9 +142,9 @@ Public Class CFormSetting03
 
     '------------------------------------------------------------------------------
     Public Shared Function IsInList(ByVal settingType As SettingType, ByVal formId As String) As Boolean
-        ' Throws KeyNotFoundException if this type's list was never stored, for example before
-        ' extraction or after the file failed to load.
-        Return lists(settingType).Contains(formId)
+        ' A type whose list was never stored, for example before extraction or after the file
+        ' failed to load, lists no form.
+        Return lists.ContainsKey(settingType) AndAlso lists(settingType).Contains(formId)
     End Function
 
 #End Region

@@ -927,7 +927,7 @@ Public Class Geometry
                             If Not p_hierarchyDict03.ContainsKey(equalTag) Then
                                 p_hierarchyDict03.Add(equalTag, xmlitem.OuterXml)
                             End If
-                        ElseIf Not p_moreFormationDict03.ContainsKey(equalTag) And ((equalTag.ToLower.Substring(0, equalTag.Length - 3) = My.Settings.FormationSchattenAusgezogen.ToLower) Or (equalTag.ToLower.Substring(0, equalTag.Length - 3) = My.Settings.FormationSchattenGestrichelt.ToLower)) Then
+                        ElseIf Not p_moreFormationDict03.ContainsKey(equalTag) AndAlso equalTag.Length >= 3 AndAlso ((equalTag.ToLower.Substring(0, equalTag.Length - 3) = My.Settings.FormationSchattenAusgezogen.ToLower) Or (equalTag.ToLower.Substring(0, equalTag.Length - 3) = My.Settings.FormationSchattenGestrichelt.ToLower)) Then
                             p_moreFormationDict03.Add(equalTag, xmlitem.OuterXml)
                         Else
                             If Not p_symbolDict03.ContainsKey(equalTag) Then
@@ -963,7 +963,7 @@ Public Class Geometry
                 WithCondition03 = CFormSetting03.IsInList(CFormSetting03.SettingType.WITH_CONDITION, name)
 
                 If CFormSetting.IsInList(CFormSetting.SettingType.WITH_DEFAULT_BASE_COLOR_BLACK, GetPrefix(name)) Then
-                    p_GeometryColor = "#000000"
+                    p_GeometryColor03 = "#000000"
                 Else
                     'Search the color of base geometry
                     For Each Str As KeyValuePair(Of String, String) In p_symbolDict03
@@ -973,7 +973,7 @@ Public Class Geometry
                         Dim index As Integer
                         index = Str.Value.IndexOf("stroke=" & Chr(34) & "#")
                         If index > -1 Then
-                            p_GeometryColor = Str.Value.Substring(index + 8, 7)
+                            p_GeometryColor03 = Str.Value.Substring(index + 8, 7)
                         End If
                     Next
                 End If
@@ -1001,7 +1001,7 @@ Public Class Geometry
             If myStr.Key.Equals(id) Then
                 Dim index As Integer = myStr.Value.IndexOf("stroke=" & Chr(34) & "#")
                 If index > -1 Then
-                    p_GeometryColor = myStr.Value.Substring(index + 8, 7)
+                    p_GeometryColor03 = myStr.Value.Substring(index + 8, 7)
                 End If
                 Exit For
             End If
@@ -1378,7 +1378,7 @@ Public Class Geometry
         If WithPlanned03 Then
             frmMain.chkDotted03.Visible = True
             frmMain.chkDotted03.Enabled = True
-            LoadHierarchy()
+            LoadHierarchy03()
         Else
             frmMain.chkDotted03.Visible = False
             ' Unchecked so a hidden option does not stay in effect.

@@ -36,8 +36,9 @@ Public Class ImportExport
 
     Public Sub CopyToClipboard()
         Dim b As Bitmap = GetImage()
-        ' True keeps the image on the clipboard after the application exits.
-        Clipboard.SetDataObject(b, True)
+        ' True keeps the image on the clipboard after the application exits. A failed screenshot
+        ' leaves no bitmap and nothing is copied.
+        If b IsNot Nothing Then Clipboard.SetDataObject(b, True)
     End Sub
 
     Public Sub Print()
@@ -389,29 +390,39 @@ Public Class ImportExport
         ' Stays empty when the dialog was cancelled or threw, so nothing is written.
         If Not String.IsNullOrEmpty(strSavePath) Then
             Dim strExtention As String = IO.Path.GetExtension(strSavePath)
-            Select Case strExtention.ToLower
-                Case ".bmp"
-                    Dim bmp As Bitmap = GetImage()
-                    bmp.Save(strSavePath, ImageFormat.Bmp)
-                Case ".jpg", ".jpeg"
-                    Dim bmp As Bitmap = GetImage()
-                    bmp.Save(strSavePath, ImageFormat.Jpeg)
-                Case ".png"
-                    Dim bmp As Bitmap = GetImage()
-                    ' Every pixel equal to BackColor becomes fully transparent.
-                    bmp.MakeTransparent(BackColor)
-                    bmp.Save(strSavePath, ImageFormat.Png)
-                Case ".gif"
-                    Dim bmp As Bitmap = GetImage()
-                    bmp = MakeGifTransparent(bmp, BackColor)
-                    bmp.Save(strSavePath, ImageFormat.Gif)
-                Case ".tiff", ".tif"
-                    Dim bmp As Bitmap = GetImage()
-                    bmp.Save(strSavePath, ImageFormat.Tiff)
-                ' Any other extension, including none, gets a copy of the temporary SVG file.
-                Case Else
-                    IO.File.Copy(frmMain.TempSVGPath, strSavePath, True)
-            End Select
+            Try
+                Select Case strExtention.ToLower
+                    Case ".bmp"
+                        Dim bmp As Bitmap = GetImage()
+                        bmp.Save(strSavePath, ImageFormat.Bmp)
+                        bmp.Dispose()
+                    Case ".jpg", ".jpeg"
+                        Dim bmp As Bitmap = GetImage()
+                        bmp.Save(strSavePath, ImageFormat.Jpeg)
+                        bmp.Dispose()
+                    Case ".png"
+                        Dim bmp As Bitmap = GetImage()
+                        ' Every pixel equal to BackColor becomes fully transparent.
+                        bmp.MakeTransparent(BackColor)
+                        bmp.Save(strSavePath, ImageFormat.Png)
+                        bmp.Dispose()
+                    Case ".gif"
+                        Dim bmp As Bitmap = GetImage()
+                        bmp = MakeGifTransparent(bmp, BackColor)
+                        bmp.Save(strSavePath, ImageFormat.Gif)
+                        bmp.Dispose()
+                    Case ".tiff", ".tif"
+                        Dim bmp As Bitmap = GetImage()
+                        bmp.Save(strSavePath, ImageFormat.Tiff)
+                        bmp.Dispose()
+                    ' Any other extension, including none, gets a copy of the temporary SVG file.
+                    Case Else
+                        IO.File.Copy(frmMain.TempSVGPath, strSavePath, True)
+                End Select
+            Catch ex As Exception
+                ' A failed screenshot leaves no bitmap to save.
+                Logger.Write("Could not save '" & strSavePath & "' : " & ex.Message, Logger.LEVEL.ERROR)
+            End Try
         End If
     End Sub
 
@@ -493,9 +504,9 @@ Public Class ImportExport
             Dim argb As Integer = myColor.ToArgb
             Dim i As Integer = 0
             Dim c As Color
-            ' If no palette entry equals the background color, the default index 255 is made
-            ' transparent instead. If several entries match, the last one wins.
-            Dim transIndex As Integer = 255
+            ' If no palette entry equals the background color, nothing is made transparent. If
+            ' several entries match, the last one wins.
+            Dim transIndex As Integer = -1
             For Each c In palette.Entries
                 If c.ToArgb = argb Then
                     transIndex = i
@@ -511,7 +522,7 @@ Public Class ImportExport
                 i += 1
             Next
             ''but set transparent color to alpha = 0
-            opalette.Entries(transIndex) = Color.FromArgb(0, palette.Entries(transIndex))
+            If transIndex > -1 Then opalette.Entries(transIndex) = Color.FromArgb(0, palette.Entries(transIndex))
             ''take over altered palette
             outputBitmap.Palette = opalette
 
@@ -600,6 +611,7 @@ Public Class ImportExport
             dc = g.GetHdc
             ImportExport.BitBlt(dc.ToInt32, 0, 0, control.Width, control.Height, hDCSrc, 0, 0, ImportExport.SRCCOPY)
             g.ReleaseHdc(dc)
+            g.Dispose()
             ImportExport.ReleaseDC(hdc, hDCSrc)
         Catch ex As Exception
             Logger.Write("Could not make screenshot : " & ex.Message, Logger.LEVEL.ERROR)
@@ -618,6 +630,7 @@ Public Class ImportExport
         ' An edge whose scan finds nothing keeps its start value, so an all-background image is
         ' kept at full size.
         Dim croppedScreenshot As Bitmap = myFullScreenshot.Clone(New Rectangle(left, top, right - left + 1, bottom - top + 1), myFullScreenshot.PixelFormat)
+        myFullScreenshot.Dispose()
         Return croppedScreenshot
     End Function
 

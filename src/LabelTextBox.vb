@@ -89,11 +89,9 @@ Partial Public Class LabelTextBox
         OnGotFocus(e)
     End Sub
 
-    ''' <summary>
-    ''' MyBase.OnClick is not called, so this control's Click event is not raised from here.
-    ''' </summary>
     Protected Overrides Sub OnClick(e As EventArgs)
         OnGotFocus(e)
+        MyBase.OnClick(e)
     End Sub
 
     Protected Overrides Sub OnGotFocus(e As EventArgs)

@@ -379,7 +379,7 @@ Public Class Language
                         For Each translationNode As XmlNode In directoryNode
                             If translationNode.Attributes.Count = 1 Then
                                 Dim id As String = translationNode.Attributes.Item(0).InnerText
-                                If languageDict.ContainsKey(id) = False Then
+                                If languageDict(parentId).ContainsKey(id) = False Then
                                     languageDict(parentId).Add(id, New Dictionary(Of String, String))
                                     For Each line As XmlNode In translationNode
                                         If Me.IsLanguageValid(line.Name) Then

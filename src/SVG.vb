@@ -284,11 +284,11 @@ Public Class SVG
         width = CStr(myXMlWidth(0).Attributes("width").InnerXml).ToLower()
         height = CStr(myXMlWidth(0).Attributes("height").InnerXml).ToLower()
         ' Only a trailing px is removed, after lowering, so "120PX" becomes 120. Any other unit
-        ' makes CDbl throw, and CDbl parses with the current culture.
+        ' throws. SVG numbers use a decimal point whatever the culture.
         RemovesFromEnd(width, "px")
         RemovesFromEnd(height, "px")
-        myWidth = CDbl(width)
-        myHeight = CDbl(height)
+        myWidth = Double.Parse(width, CultureInfo.InvariantCulture)
+        myHeight = Double.Parse(height, CultureInfo.InvariantCulture)
 
     End Sub
 
@@ -323,11 +323,11 @@ Public Class SVG
         imageWidth = SVGPreview.SVGControl.Width
         imageHeight = SVGPreview.SVGControl.Height
 
-        viewBox.Value = "0 0 " + myWidth.ToString + " " + myHeight.ToString()
+        viewBox.Value = "0 0 " + myWidth.ToString(CultureInfo.InvariantCulture) + " " + myHeight.ToString(CultureInfo.InvariantCulture)
         preserveAspectRatio.Value = "xMinYMin meet"
-        style.Value = "overflow:visible;enabled-background:new 0 0 " + myWidth.ToString() + " " + myHeight.ToString() + ";"
-        width.Value = myWidth.ToString()
-        height.Value = myHeight.ToString()
+        style.Value = "overflow:visible;enabled-background:new 0 0 " + myWidth.ToString(CultureInfo.InvariantCulture) + " " + myHeight.ToString(CultureInfo.InvariantCulture) + ";"
+        width.Value = myWidth.ToString(CultureInfo.InvariantCulture)
+        height.Value = myHeight.ToString(CultureInfo.InvariantCulture)
 
 
         ' addind new attributes to the svg tag
@@ -496,7 +496,7 @@ Public Class SVG
         ' In an SVG transform list the rightmost operation applies first, so the translate values
         ' are in unscaled symbol units and get multiplied by the scale. The class fnt0 makes the
         ' texts inside take the style written by ReplaceFont.
-        transform = "<g transform=""scale(" + converter.ToString() + ")" + " translate(" + myXTranslation.ToString + "," + myYTRanslation.ToString() + ")" + """ " + "class=""fnt0"">"
+        transform = "<g transform=""scale(" + converter.ToString(CultureInfo.InvariantCulture) + ")" + " translate(" + myXTranslation.ToString(CultureInfo.InvariantCulture) + "," + myYTRanslation.ToString(CultureInfo.InvariantCulture) + ")" + """ " + "class=""fnt0"">"
         myWidth = myWidth * converter
         myHeight = myHeight * converter
         ' Keeps the x translation of every build in My.Settings.getXtranslate.
@@ -664,8 +664,8 @@ Public Class SVG
                 If frmMain.chkStab.Checked Then viewBox = viewBox + 2
 
                 If viewBox > textLength Then
-                    If width1 > 0 AndAlso viewBox > textLength + My.Settings.SymbolMargin + width1 Then
-                        myWidth = myWidth + (viewBox - (textLength + My.Settings.SymbolMargin + width1))
+                    If width1 > 0 Then
+                        If viewBox > textLength + My.Settings.SymbolMargin + width1 Then myWidth = myWidth + (viewBox - (textLength + My.Settings.SymbolMargin + width1))
                     Else
                         myWidth = myWidth + (viewBox - textLength)
                     End If
@@ -765,22 +765,22 @@ Public Class SVG
             If Not String.IsNullOrEmpty(frmMain.txtD.Text) Then
                 ' D, E and F share one x: past the G/H/J shift, the geometry width and a margin on
                 ' each side.
-                body = body + "<text id=""D"" x=""" + CStr(startX + My.Settings.SymbolMargin + textLength + My.Settings.SymbolMargin) + """ y=""" + pos1.ToString() + """ class=""fnt0"">" + Utility.Convert(frmMain.txtD.Text) + "</text>" + Environment.NewLine
+                body = body + "<text id=""D"" x=""" + (startX + My.Settings.SymbolMargin + textLength + My.Settings.SymbolMargin).ToString(CultureInfo.InvariantCulture) + """ y=""" + pos1.ToString(CultureInfo.InvariantCulture) + """ class=""fnt0"">" + Utility.Convert(frmMain.txtD.Text) + "</text>" + Environment.NewLine
             End If
             If Not String.IsNullOrEmpty(frmMain.txtE.Text) Then
-                body = body + "<text id=""E"" x=""" + CStr(startX + My.Settings.SymbolMargin + textLength + My.Settings.SymbolMargin) + """ y=""" + pos2.ToString() + """ class=""fnt0"">" + Utility.Convert(frmMain.txtE.Text) + "</text>" + Environment.NewLine
+                body = body + "<text id=""E"" x=""" + (startX + My.Settings.SymbolMargin + textLength + My.Settings.SymbolMargin).ToString(CultureInfo.InvariantCulture) + """ y=""" + pos2.ToString(CultureInfo.InvariantCulture) + """ class=""fnt0"">" + Utility.Convert(frmMain.txtE.Text) + "</text>" + Environment.NewLine
             End If
             If Not String.IsNullOrEmpty(frmMain.txtF.Text) Then
-                body = body + "<text id=""F"" x=""" + CStr(startX + My.Settings.SymbolMargin + textLength + My.Settings.SymbolMargin) + """ y=""" + pos3.ToString() + """ class=""fnt0"">" + Utility.Convert(frmMain.txtF.Text) + "</text>" + Environment.NewLine
+                body = body + "<text id=""F"" x=""" + (startX + My.Settings.SymbolMargin + textLength + My.Settings.SymbolMargin).ToString(CultureInfo.InvariantCulture) + """ y=""" + pos3.ToString(CultureInfo.InvariantCulture) + """ class=""fnt0"">" + Utility.Convert(frmMain.txtF.Text) + "</text>" + Environment.NewLine
             End If
             If Not String.IsNullOrEmpty(frmMain.txtG.Text) Then
-                body = body + "<text id=""G"" x=""" + CStr(startX) + """ y=""" + pos1.ToString() + """ text-anchor=""end" + """ class=""fnt0"">" + Utility.Convert(frmMain.txtG.Text) + "</text>" + Environment.NewLine
+                body = body + "<text id=""G"" x=""" + startX.ToString(CultureInfo.InvariantCulture) + """ y=""" + pos1.ToString(CultureInfo.InvariantCulture) + """ text-anchor=""end" + """ class=""fnt0"">" + Utility.Convert(frmMain.txtG.Text) + "</text>" + Environment.NewLine
             End If
             If Not String.IsNullOrEmpty(frmMain.txtH.Text) Then
-                body = body + "<text id=""H"" x=""" + CStr(startX) + """ y=""" + pos2.ToString() + """ text-anchor=""end" + """ class=""fnt0"">" + Utility.Convert(frmMain.txtH.Text) + "</text>" + Environment.NewLine
+                body = body + "<text id=""H"" x=""" + startX.ToString(CultureInfo.InvariantCulture) + """ y=""" + pos2.ToString(CultureInfo.InvariantCulture) + """ text-anchor=""end" + """ class=""fnt0"">" + Utility.Convert(frmMain.txtH.Text) + "</text>" + Environment.NewLine
             End If
             If Not String.IsNullOrEmpty(frmMain.txtJ.Text) Then
-                body = body + "<text id=""J"" x=""" + CStr(startX) + """ y=""" + pos3.ToString() + """ text-anchor=""end" + """ class=""fnt0"">" + Utility.Convert(frmMain.txtJ.Text) + "</text>" + Environment.NewLine
+                body = body + "<text id=""J"" x=""" + startX.ToString(CultureInfo.InvariantCulture) + """ y=""" + pos3.ToString(CultureInfo.InvariantCulture) + """ text-anchor=""end" + """ class=""fnt0"">" + Utility.Convert(frmMain.txtJ.Text) + "</text>" + Environment.NewLine
             End If
         End If
         If Not String.IsNullOrEmpty(frmMain.txtK.Text) Then
@@ -815,7 +815,7 @@ Public Class SVG
             ' My.Settings.VertikalFreitext moves K down. The height grows separately in
             ' GetPositions by the value of nmrVertikalFreitext.
             pos4 = pos4 + My.Settings.VertikalFreitext
-            body = body + "<text id=""K"" x=""" + CStr(startNumber) + """ y=""" + pos4.ToString() + """ text-anchor=""" + str + """ class=""fnt0"">" + Utility.Convert(frmMain.txtK.Text) + "</text>" + Environment.NewLine
+            body = body + "<text id=""K"" x=""" + startNumber.ToString(CultureInfo.InvariantCulture) + """ y=""" + pos4.ToString(CultureInfo.InvariantCulture) + """ text-anchor=""" + str + """ class=""fnt0"">" + Utility.Convert(frmMain.txtK.Text) + "</text>" + Environment.NewLine
         End If
 
         Return body

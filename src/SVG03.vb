@@ -78,7 +78,7 @@ Public Class SVG03
       Else
         ' ReplaceFont also sets p_doubleFontString, which CreateBody reads, so this step must stay
         ' ahead of CreateBody.
-        header = ReplaceFont(header, p_fontSize, frmMain.GeometryHandler.GeometryColor)
+        header = ReplaceFont(header, p_fontSize, frmMain.GeometryHandler.GeometryColor03)
       End If
 
       geom = CreateBody()
@@ -268,13 +268,14 @@ Public Class SVG03
     elem = myXMLHeader.DocumentElement
 
     ' The root needs width and height attributes; a missing one throws. Only a "px" suffix is
-    ' stripped, so any other unit makes CDbl fail.
+    ' stripped, so any other unit makes the parse fail. SVG numbers use a decimal point whatever
+    ' the culture.
     elementWidth = elem.Attributes("width").InnerXml.ToLower
     elementHeight = elem.Attributes("height").InnerXml.ToLower
 
-    width = CDbl(elementWidth.Replace("px", ""))
+    width = Double.Parse(elementWidth.Replace("px", ""), CultureInfo.InvariantCulture)
 
-    height = CDbl(elementHeight.Replace("px", ""))
+    height = Double.Parse(elementHeight.Replace("px", ""), CultureInfo.InvariantCulture)
 
   End Sub
 
@@ -341,12 +342,12 @@ Public Class SVG03
 
         fonttemplate = My.Settings.StyleBeginTag &
                        Environment.NewLine &
-                       ".fnt0 {font-weight:bold;font-size:" & myFontSize.ToString() &
+                       ".fnt0 {font-weight:bold;font-size:" & myFontSize.ToString(CultureInfo.InvariantCulture) &
                             "px;font-family:'" & p_fontFamily & "';fill:" & myFontColor & "}" &
                        Environment.NewLine &
                        My.Settings.StyleEndTag
         ' The enlarged font is one and a half times the base: 27.5 px becomes 41.25 px.
-        p_doubleFontString = "font-weight=""bold"" font-size=""" & (myFontSize * 1.5).ToString() &
+        p_doubleFontString = "font-weight=""bold"" font-size=""" & (myFontSize * 1.5).ToString(CultureInfo.InvariantCulture) &
                              "px"" font-family=""'" & p_fontFamily & "'"" fill=""" & myFontColor & """"
 
       Else
@@ -354,13 +355,13 @@ Public Class SVG03
 
         fonttemplate = My.Settings.StyleBeginTag &
                        Environment.NewLine &
-                       ".fnt0 {font-weight:bold;font-size:" & myFontSize.ToString() &
+                       ".fnt0 {font-weight:bold;font-size:" & myFontSize.ToString(CultureInfo.InvariantCulture) &
                             "px;font-family:'" & p_fontFamily &
                             "';font-stretch:" & p_fontStrech &
                             ";fill:" & myFontColor & "}" &
                        Environment.NewLine &
                        My.Settings.StyleEndTag
-        p_doubleFontString = "font-weight=""bold"" font-size=""" & (myFontSize * 1.5).ToString() &
+        p_doubleFontString = "font-weight=""bold"" font-size=""" & (myFontSize * 1.5).ToString(CultureInfo.InvariantCulture) &
                              "px"" font-family=""'" & p_fontFamily &
                              "'"" font-stretch=""" & p_fontStrech &
                              """ fill=""" & myFontColor & """"
@@ -429,12 +430,12 @@ Public Class SVG03
 
         ' txtMunderB_left, txtMB_left, txtLBedge and txtRBedge must exist for every formation in
         ' the positions file. A missing key throws, and CreateSymbol then returns an empty string.
-        Dim yMunderB As Double = ShiftPositionForAddFormations(CDbl(myDict("txtMunderB_left")(YCOORD)), YCOORD)
+        Dim yMunderB As Double = ShiftPositionForAddFormations(Double.Parse(myDict("txtMunderB_left")(YCOORD), CultureInfo.InvariantCulture), YCOORD)
 
         ' Falls back to the txtMB line when the lower line has no position or either text is
         ' empty.
         If yMunderB = 0 Or frmMain.txtMunderB.Text = "" Or frmMain.txtMB.Text = "" Then
-          yMunderB = ShiftPositionForAddFormations(CDbl(myDict("txtMB_left")(YCOORD)), YCOORD)
+          yMunderB = ShiftPositionForAddFormations(Double.Parse(myDict("txtMB_left")(YCOORD), CultureInfo.InvariantCulture), YCOORD)
         End If
 
         If Not yMunderB = 0 And Not frmMain.txtMB.Text = "" And frmMain.nmrVertikalFreitext03.Value > 0 Then
@@ -452,8 +453,8 @@ Public Class SVG03
       End If
       '***
 
-      Dim xLeftEdgePos = CDbl(myDict("txtLBedge")(XCOORD))
-      Dim xRightEdgePos = CDbl(myDict("txtRBedge")(XCOORD))
+      Dim xLeftEdgePos = Double.Parse(myDict("txtLBedge")(XCOORD), CultureInfo.InvariantCulture)
+      Dim xRightEdgePos = Double.Parse(myDict("txtRBedge")(XCOORD), CultureInfo.InvariantCulture)
 
       otherPosX = 0
       Dim otherPosY As Double = 0
@@ -620,7 +621,7 @@ Public Class SVG03
     ' In SVG the rightmost transform applies first, so a point x lands at scale * (x +
     ' translateX). Example: left edge 50 and widest left text 30 give translateX -20. The edge
     ' then maps to 30, and the end-anchored left text starts near 0.
-    Return "<g transform=""scale(" & scale.ToString() & ") translate(" & translateX.ToString() & ",0)"">"
+    Return "<g transform=""scale(" & scale.ToString(CultureInfo.InvariantCulture) & ") translate(" & translateX.ToString(CultureInfo.InvariantCulture) & ",0)"">"
 
   End Function
 
@@ -636,7 +637,7 @@ Public Class SVG03
 
       If frmMain.GeometryHandler.MoreFormationRight03 Then
         If Achse = XCOORD Then
-          Return CStr(CDbl(Koordinate) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2)))
+          Return (Double.Parse(Koordinate, CultureInfo.InvariantCulture) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2))).ToString(CultureInfo.InvariantCulture)
         Else
           Return Koordinate
         End If
@@ -644,10 +645,10 @@ Public Class SVG03
         If Achse = XCOORD Then
           Return Koordinate
         Else
-          Return CStr(CDbl(Koordinate) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2)))
+          Return (Double.Parse(Koordinate, CultureInfo.InvariantCulture) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2))).ToString(CultureInfo.InvariantCulture)
         End If
       ElseIf frmMain.GeometryHandler.MoreFormationDiag03 Then
-        Return CStr(CDbl(Koordinate) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT))
+        Return (Double.Parse(Koordinate, CultureInfo.InvariantCulture) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT)).ToString(CultureInfo.InvariantCulture)
       Else
         Return Koordinate
       End If
@@ -820,7 +821,7 @@ Public Class SVG03
 
       ' Colour is replaced before the texts are appended. Texts take their fill from the fnt0 rule
       ' written by ReplaceFont.
-      body = myColorHandler.ChangeForegroundColor(body, frmMain.GeometryHandler.ForeColor, frmMain.GeometryHandler.GeometryColor)
+      body = myColorHandler.ChangeForegroundColor(body, frmMain.GeometryHandler.ForeColor, frmMain.GeometryHandler.GeometryColor03)
     End If
 
     If p_positionDict03.ContainsKey(CType(frmMain.cmboForm03.SelectedItem, ComboItem).id) Then
@@ -920,8 +921,8 @@ Public Class SVG03
                 textAlignment = "middle"
 
                 If locationX = "0" Then
-                  locationX = myDict("txtMT_left")(XCOORD)
-                  locationY = myDict("txtMT_left")(YCOORD)
+                  locationX = myDict("txtMT_right")(XCOORD)
+                  locationY = myDict("txtMT_right")(YCOORD)
                   textAlignment = "end"
                 End If
               End If
@@ -940,8 +941,8 @@ Public Class SVG03
                 textAlignment = "middle"
 
                 If locationX = "0" Then
-                  locationX = myDict("txtMB_left")(XCOORD)
-                  locationY = myDict("txtMB_left")(YCOORD)
+                  locationX = myDict("txtMB_right")(XCOORD)
+                  locationY = myDict("txtMB_right")(YCOORD)
                   textAlignment = "end"
                 End If
               End If
@@ -949,9 +950,9 @@ Public Class SVG03
 
             Dim txtMBvertikal As Double
             ' If y does not parse it is taken as 0, leaving only the vertical offset.
-            Double.TryParse(locationY, txtMBvertikal)
+            Double.TryParse(locationY, NumberStyles.Float, CultureInfo.InvariantCulture, txtMBvertikal)
             txtMBvertikal = txtMBvertikal + CDbl(frmMain.nmrVertikalFreitext03.Value)
-            locationY = txtMBvertikal.ToString() 'reconvert double to String
+            locationY = txtMBvertikal.ToString(CultureInfo.InvariantCulture) 'reconvert double to String
 
             ' These formations draw txtMB with the enlarged font string from ReplaceFont and
             ' without the formation shift.
@@ -992,8 +993,8 @@ Public Class SVG03
                   textAlignment = "middle"
 
                   If locationX = "0" Then
-                    locationX = myDict("txtMunderB_left")(XCOORD)
-                    locationY = myDict("txtMunderB_left")(YCOORD)
+                    locationX = myDict("txtMunderB_right")(XCOORD)
+                    locationY = myDict("txtMunderB_right")(YCOORD)
                     textAlignment = "end"
                   End If
                 End If
@@ -1032,8 +1033,8 @@ Public Class SVG03
                   textAlignment = "middle"
 
                   If locationX = "0" Then
-                    locationX = myDict("txtMB_left")(XCOORD)
-                    locationY = myDict("txtMB_left")(YCOORD)
+                    locationX = myDict("txtMB_right")(XCOORD)
+                    locationY = myDict("txtMB_right")(YCOORD)
                     textAlignment = "end"
                   End If
                 End If

@@ -108,6 +108,7 @@ Public Class Screenshot
                 i = i + 1
 
                 Logger.Write("Try to make screenshot (take " & i.ToString & ")", Logger.LEVEL.DEBUG)
+                If screenshot IsNot Nothing Then screenshot.Dispose()
                 screenshot = GetBitmpaFromControl(_browser)
 
                 Application.DoEvents()
@@ -176,6 +177,7 @@ Public Class Screenshot
             graph.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
             graph.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             control.DrawToBitmap(bitmap, New Rectangle(0, 0, control.ClientSize.Width, control.ClientSize.Height))
+            graph.Dispose()
 
         Catch ex As Exception
             Logger.Write("Could not make screenshot : " & ex.Message, Logger.LEVEL.ERROR)
@@ -221,7 +223,7 @@ Public Class Screenshot
             Dim argbColor As Integer = myColor.ToArgb
             Dim argbCurrent As Color
             Dim intTransGIF As Integer = 0
-            Dim intTransNew As Integer = 255
+            Dim intTransNew As Integer = -1
 
             ' find the transparent color position in the palette
             For Each argbCurrent In myOldPalette.Entries
@@ -240,8 +242,8 @@ Public Class Screenshot
                 intTransGIF += 1
             Next
 
-            ' set the transparent color position in the new palette
-            myNewPalette.Entries(intTransNew) = Color.FromArgb(0, myOldPalette.Entries(intTransNew))
+            ' set the transparent color position in the new palette, if the colour is in it
+            If intTransNew > -1 Then myNewPalette.Entries(intTransNew) = Color.FromArgb(0, myOldPalette.Entries(intTransNew))
 
             ' assign the new palette to the new GIF
             transparentGif.Palette = myNewPalette

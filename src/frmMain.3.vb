@@ -82,6 +82,9 @@ Partial Public Class frmMain
         ' display is off.
         Dim isReady As Boolean = ReadyToDisplay
         ReadyToDisplay = False
+        ' Colours are reset before the structure group is chosen, so the group handler's Babs
+        ' colour style is what the refresh below uses.
+        ResetColors()
 
         'get the selected file path
         GeometryHandler.LoadStructuregroup(DirectCast(cmboStructure03.SelectedItem, ComboItem).Value)
@@ -100,9 +103,6 @@ Partial Public Class frmMain
         Else
             txtLM.Text = ""
         End If
-        ' Colours are reset before ReadyToDisplay is restored, so the refresh below uses default
-        ' colours for the new structure.
-        ResetColors()
         ReadyToDisplay = isReady
         UpdateReglButton()
         RefreshDisplay()
@@ -277,6 +277,7 @@ Partial Public Class frmMain
     Private Sub txtFactor_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFactor.KeyUp
         If (e.KeyCode = Keys.Enter) Then
             Dim oldValue As Integer = scaleBar.Value
+            If txtFactor.Text = "" Then txtFactor.Text = (scaleBar.Value / 100).ToString("#.00")
             ' The factor is capped at 200 here. Values below the bar's minimum are clamped by
             ' UpdateScaleBar instead. Text such as "1.5" becomes bar value 150.
             If (CDbl(txtFactor.Text) > 200) Then
@@ -294,6 +295,7 @@ Partial Public Class frmMain
     Private Sub txtFactor03_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFactor03.KeyUp
         If (e.KeyCode = Keys.Enter) Then
             Dim oldValue As Integer = scaleBar03.Value
+            If txtFactor03.Text = "" Then txtFactor03.Text = (scaleBar03.Value / 100).ToString("#.00")
             If (CDbl(txtFactor03.Text) > 200) Then
                 txtFactor03.Text = 200
                 System.Windows.Forms.MessageBox.Show("Als Faktor können nur Werte von 1-200 eigegeben werden.", My.Application.Info.AssemblyName & " warning", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
@@ -308,6 +310,7 @@ Partial Public Class frmMain
 
     Private Sub txtFactor_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFactor.LostFocus
         Dim oldValue As Integer = scaleBar.Value
+        If txtFactor.Text = "" Then txtFactor.Text = (scaleBar.Value / 100).ToString("#.00")
         If (CDbl(txtFactor.Text) > 200) Then
             txtFactor.Text = 200
             System.Windows.Forms.MessageBox.Show("Als Faktor können nur Werte von 1-200 eigegeben werden.", My.Application.Info.AssemblyName & " warning", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
@@ -320,6 +323,7 @@ Partial Public Class frmMain
 
     Private Sub txtFactor03_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtFactor03.LostFocus
         Dim oldValue As Integer = scaleBar03.Value
+        If txtFactor03.Text = "" Then txtFactor03.Text = (scaleBar03.Value / 100).ToString("#.00")
         If (CDbl(txtFactor03.Text) > 200) Then
             txtFactor03.Text = 200
             System.Windows.Forms.MessageBox.Show("Als Faktor können nur Werte von 1-200 eigegeben werden.", My.Application.Info.AssemblyName & " warning", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Warning)
@@ -587,6 +591,7 @@ Partial Public Class frmMain
             ' The handler is detached before the reference is dropped. RemoveCalendar does nothing
             ' when no calendar is open.
             RemoveHandler calendar.DateSelected, AddressOf DateSelected
+            calendar.Dispose()
             calendar = Nothing
         End If
     End Sub
@@ -806,6 +811,11 @@ Partial Public Class frmMain
     Private Sub btnDrag_MouseMove(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDrag.MouseMove
         If drag Then
             Dim myImg As Bitmap = ImportExportHandler.GetImage()
+            ' A failed screenshot leaves nothing to drag.
+            If myImg Is Nothing Then
+                drag = False
+                Return
+            End If
 
             Dim stream As New System.IO.MemoryStream
 
@@ -835,6 +845,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnDrag_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnDrag.Click
+        ' A click without a move ends the press, so no drag starts later.
+        drag = False
         MessageBox.Show(btnDrag.Text, "Drag & Drop", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 

@@ -412,6 +412,14 @@ Partial Public Class frmMain
         ImportExportHandler.CopyToClipboard()
     End Sub
 
+    ''' <summary>
+    ''' The copy shortcut in a text field copies the field's text, not the symbol.
+    ''' </summary>
+    Protected Overrides Function ProcessCmdKey(ByRef msg As Message, keyData As Keys) As Boolean
+        If keyData = (Keys.Control Or Keys.C) AndAlso TypeOf ActiveControl Is TextBoxBase Then Return False
+        Return MyBase.ProcessCmdKey(msg, keyData)
+    End Function
+
     Private Sub MenuExit(ByVal sender As Object, ByVal e As EventArgs)
         Me.Close()
     End Sub

@@ -52,7 +52,7 @@ Public Class frmSymOverview
             l_formstate = My.Settings.FormationAusgezogen
 
             'Overview of Symbol kommt rueber in Preview Window
-        ElseIf frmMain.tabEditors.SelectedTab.Name.Equals(frmMain.tabSymbolEditor.Name) = True Then
+        ElseIf frmMain.tabEditors.SelectedTab.Name.Equals(frmMain.tabSymbolEditor.Name) = True And frmMain.cmboForm.SelectedItem IsNot Nothing Then
             Me.svgFile = CType(frmMain.cmboForm.SelectedItem, ComboItem).Value
             If frmMain.GeometryHandler.WithTarnCheckBox And frmMain.chkTarn.Checked Then
                 Dim lastIndexOfDot As Integer = svgFile.LastIndexOf(".")

@@ -154,9 +154,8 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub cmboColorStyle03_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmboColorStyle03.SelectedValueChanged
-        ' Saves ReadyToDisplay and holds it False while the colours are changed below. The saved
-        ' value is put back only inside the WithColorstyle03 branch, so if that flag is False,
-        ' ReadyToDisplay is still False when RefreshDisplay runs.
+        ' Saves ReadyToDisplay and holds it False while the colours are changed below, then puts
+        ' the saved value back before RefreshDisplay runs.
         Dim tmp As Boolean = ReadyToDisplay
         ReadyToDisplay = False
         If GeometryHandler.WithColorstyle03 Then
@@ -173,8 +172,8 @@ Partial Public Class frmMain
                 btnResetColor.Visible = False
                 Colormanagement()
             End If
-            ReadyToDisplay = tmp
         End If
+        ReadyToDisplay = tmp
         RefreshDisplay()
     End Sub
 
@@ -222,8 +221,8 @@ Partial Public Class frmMain
                 btnChangeBackColor.Visible = False
                 ColormanagementBabs()
             End If
-            ReadyToDisplay = tmp
         End If
+        ReadyToDisplay = tmp
         RefreshDisplay()
     End Sub
 

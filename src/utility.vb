@@ -216,15 +216,16 @@ Public Class Utility
     End Function
 
     Public Shared Function GetVersionString() As String
-        Return My.Application.Info.Version.ToString().Substring(0, 5)
+        Return My.Application.Info.Version.ToString(3)
     End Function
 
     ''' <summary>
-    ''' Items must be ComboItem objects, otherwise the cast throws.
+    ''' Items must be ComboItem objects, otherwise the cast throws. With no item selected the id is
+    ''' empty.
     ''' </summary>
     Public Shared Function GetComboActualId(combo As ComboBox) As String
         Dim myOutput As String = String.Empty
-        If combo IsNot Nothing AndAlso combo.Items.Count > 0 Then
+        If combo IsNot Nothing AndAlso combo.Items.Count > 0 AndAlso combo.SelectedItem IsNot Nothing Then
             myOutput = CType(combo.SelectedItem, ComboItem).id
         End If
         Return myOutput
@@ -248,8 +249,12 @@ Public Class Utility
         End SyncLock
     End Sub
 
+    ''' <summary>
+    ''' One generator for all calls, so calls in quick succession do not share a time seed.
+    ''' </summary>
+    Private Shared ReadOnly randomGen As Random = New Random()
+
     Public Shared Function GerRandom(min As Integer, max As Integer) As Integer
-        Dim randomGen As Random = New Random()
         ' max is exclusive, so GerRandom(1, 6) returns 1 to 5.
         Return randomGen.Next(min, max)
     End Function

@@ -68,6 +68,12 @@ Public Class FormationEditorTests
     Public Sub BabsColourStylesAndTheRegulationButtonFollowTheCivilStructure()
         Dim svg = Draw("ZivilerAufbau", "ZivilerAufbau_Organisationen_Formation", Sub(f) Ui.Choose(f.cmboColorStyleBabs03, "feuerwehr"))
         Assert.Contains("fill=""#ff0000""", svg)
+        Dim again = Ui.Run(Function()
+                               Ui.Choose(Ui.Form.cmboStructure03, "MilitaerischerAufbau")
+                               Ui.Choose(Ui.Form.cmboStructure03, "ZivilerAufbau")
+                               Return File.ReadAllText(Ui.Form.TempSVGPath)
+                           End Function)
+        Assert.Contains("fill=""#ff0000""", again)
         Dim shown = Ui.Run(Function()
                                Dim f = Ui.Form
                                Dim onTab = f.btnRegl.Visible AndAlso f.cmboColorStyleBabs03.Visible AndAlso Not f.cmboColorStyle03.Visible

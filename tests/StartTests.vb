@@ -31,6 +31,13 @@ Public Class StartTests
         Dim f = Ui.Form
         Dim svg = TypeAndRefresh(f.tabKartuschenEditor, f.kartMilTab, f.txtKursBezeichnung, "Stabskurs7")
         Assert.Contains(">Stabskurs7<", svg)
+        Dim clicks = Ui.Run(Function()
+                                Dim count = 0
+                                AddHandler f.txtKursBezeichnung.Click, Sub() count += 1
+                                Ui.Raise(f.txtKursBezeichnung, GetType(Control), "OnClick", EventArgs.Empty)
+                                Return count
+                            End Function)
+        Assert.Equal(1, clicks)
         Assert.Contains(SymTaZ.Kartuschen.ID, svg)
     End Sub
 

@@ -178,10 +178,36 @@ Public Class SymbolEditorTests
                                  Ui.Raise(Ui.Form.txtFactor, GetType(Control), "OnKeyDown", key)
                                  Dim digit As New KeyEventArgs(Keys.D5)
                                  Ui.Raise(Ui.Form.txtFactor, GetType(Control), "OnKeyDown", digit)
-                                 Return {key.SuppressKeyPress, digit.SuppressKeyPress}
+                                 Ui.Form.txtFactor.Text = ""
+                                 Ui.KeyUp(Ui.Form.txtFactor, Keys.Enter)
+                                 Return {key.SuppressKeyPress.ToString(), digit.SuppressKeyPress.ToString(), Ui.Form.txtFactor.Text}
                              End Function)
-        Assert.Equal({True, False}, refused)
+        Assert.Equal({"True", "False", "200.00"}, refused)
         Ui.Run(Sub() Ui.Form.chkAutomaticScale.Checked = True)
+    End Sub
+
+    <Fact>
+    Public Sub BothEditorsWriteSvgNumbersWithAPointUnderACommaCulture()
+        Dim svgs = Ui.Run(Function()
+                              Dim f = Ui.Form
+                              Dim culture = Thread.CurrentThread.CurrentCulture
+                              Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+                              Try
+                                  f.tabEditors.SelectedTab = f.tabSymbolEditor
+                                  Ui.Choose(f.cmboType, "Armee95")
+                                  f.btnRefresh.PerformClick()
+                                  Dim symbol = File.ReadAllText(f.TempSVGPath)
+                                  f.tabEditors.SelectedTab = f.tabRegl5200203
+                                  f.btnRefresh.PerformClick()
+                                  Return {symbol, File.ReadAllText(f.TempSVGPath)}
+                              Finally
+                                  Thread.CurrentThread.CurrentCulture = culture
+                              End Try
+                          End Function)
+        For Each svg In svgs
+            Assert.Matches("scale\(\d+\.\d+\) translate\(-?[\d.]+,", svg)
+        Next
+        Assert.Contains("font-size:27.5px", svgs(1))
     End Sub
 
     <Fact>
