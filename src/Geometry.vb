@@ -1104,11 +1104,11 @@ Public Class Geometry
         If String.IsNullOrEmpty(sSymbol) Then
             ' Italian uses the English text, as does any other language.
             Select Case lang.language
-                Case "de"
+                Case Language.GERMAN
                     myStr2 = "nicht gefunden"
-                Case "fr"
+                Case Language.FRENCH
                     myStr2 = "pas trouvé"
-                Case "it"
+                Case Language.ITALIAN
                     myStr2 = "not found"
                 Case Else
                     myStr2 = "not found"
@@ -1234,11 +1234,11 @@ Public Class Geometry
         Utility.SetComboId(cmbo, sSymbol)
         If String.IsNullOrEmpty(sSymbol) Then
             Select Case lang.language
-                Case "de"
+                Case Language.GERMAN
                     myStr2 = "nicht gefunden"
-                Case "fr"
+                Case Language.FRENCH
                     myStr2 = "pas trouvé"
-                Case "it"
+                Case Language.ITALIAN
                     myStr2 = "not found"
                 Case Else
                     myStr2 = "not found"

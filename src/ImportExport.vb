@@ -81,21 +81,21 @@ Public Class ImportExport
     End Sub
 
     Public Sub ImportFile()
-        Dim choofdlg As New OpenFileDialog
+        Dim fileDialog As New OpenFileDialog
         Try
             Dim myPath As String = GetDocumentPath()
             ' The start folder is only set when it exists. Otherwise the dialog uses its own
             ' default.
             If Not String.IsNullOrEmpty(myPath) AndAlso Directory.Exists(myPath) Then
-                choofdlg.InitialDirectory = GetDocumentPath()
+                fileDialog.InitialDirectory = GetDocumentPath()
             End If
 
-            choofdlg.RestoreDirectory = True
-            choofdlg.Filter = "SVG files (*.svg)|*.svg|All files (*.*)|*.*"
-            choofdlg.FilterIndex = 1
+            fileDialog.RestoreDirectory = True
+            fileDialog.Filter = "SVG files (*.svg)|*.svg|All files (*.*)|*.*"
+            fileDialog.FilterIndex = 1
 
-            If (choofdlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then
-                ImportFile(choofdlg.FileName)
+            If (fileDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+                ImportFile(fileDialog.FileName)
             End If
         Catch ex As Exception
             Logger.Write("Could not open import folder '" & GetDocumentPath() & "' : " & ex.Message, Logger.LEVEL.ERROR)
@@ -139,13 +139,13 @@ Public Class ImportExport
             ' The header is split on single spaces, so each value sits at a fixed position. An
             ' empty header yields one element and elements(4) throws, which ImportFile catches and
             ' logs.
-            Dim elements() As String = myGeneratorTag.Split(New Char() {" "c})
-            Dim language As String = elements(4)
+            Dim elements() As String = myGeneratorTag.Split(CChar(frmMain.SYMTAZ_GENERATOR_SEPARATOR))
+            Dim formId As String = elements(4)
             ' Position 4 holds the form id, or Kartuschen.ID for a military cartouche. Its prefix
             ' decides which editor tab is selected and which field layout is read.
-            If language = Kartuschen.ID Then
+            If formId = Kartuschen.ID Then
                 Call New Kartuschen().LoadFromImportTag(elements)
-            ElseIf frmMain.GeometryHandler.IsRegl03Prefix(language) Then
+            ElseIf frmMain.GeometryHandler.IsRegl03Prefix(formId) Then
                 frmMain.tabEditors.SelectedTab = frmMain.tabRegl5200203
                 LoadRegl03GeneratorTag(elements)
             Else
@@ -211,12 +211,12 @@ Public Class ImportExport
         frmMain.GeometryHandler.BackColor = Decode(elements(28))
 
         Dim strScale As String = elements(29)
-        ' "auto" only checks automatic scaling. Any other text is handed to UdpateScaleFactor as
+        ' "auto" only checks automatic scaling. Any other text is handed to UpdateScaleFactor as
         ' is.
         If (strScale = "auto") Then
             frmMain.chkAutomaticScale.Checked = True
         Else
-            frmMain.UdpateScaleFactor(strScale)
+            frmMain.UpdateScaleFactor(strScale)
         End If
     End Sub
 
@@ -244,7 +244,7 @@ Public Class ImportExport
             If (elements.Length >= 18) Then
                 Dim strScale As String = Decode(elements(17))
                 If (Not String.IsNullOrEmpty(strScale)) Then
-                    frmMain.UdpateScaleFactor(strScale)
+                    frmMain.UpdateScaleFactor(strScale)
                 End If
             End If
             If (intVersion >= 4) Then
@@ -305,7 +305,7 @@ Public Class ImportExport
             ' Attributes are read by position: type, numeric id, then value. Types other than
             ' form, hierarchy and language are skipped.
             For Each node In nl
-                type = CStr(node.Attributes.Item(0).InnerText).ToLower
+                type = node.Attributes.Item(0).InnerText.ToLower
                 id = CInt(node.Attributes.Item(1).InnerText)
                 value = node.Attributes.Item(2).InnerText
 
@@ -333,16 +333,16 @@ Public Class ImportExport
     End Function
 
     Public Sub SaveAs()
-        Dim choofdlg As New SaveFileDialog
+        Dim fileDialog As New SaveFileDialog
         Dim strSavePath As String = String.Empty
         Try
             Dim myPath As String = GetDocumentPath()
             If Not String.IsNullOrEmpty(myPath) AndAlso Directory.Exists(myPath) Then
-                choofdlg.InitialDirectory = GetDocumentPath()
+                fileDialog.InitialDirectory = GetDocumentPath()
             End If
 
-            choofdlg.RestoreDirectory = True
-            choofdlg.FileName = Me.GetSaveFileName()
+            fileDialog.RestoreDirectory = True
+            fileDialog.FileName = Me.GetSaveFileName()
             Dim colFileTypes As Dictionary(Of Integer, CExtention) = New Dictionary(Of Integer, CExtention)
             colFileTypes.Add(1, New CExtention("SVG files (*.svg)|*.svg", ".svg"))
             colFileTypes.Add(2, New CExtention("PNG files (*.png)|*.png", ".png"))
@@ -360,15 +360,15 @@ Public Class ImportExport
                     strFilter = strFilter & "|"
                 End If
             Next
-            choofdlg.Filter = strFilter
-            choofdlg.FilterIndex = 1
+            fileDialog.Filter = strFilter
+            fileDialog.FilterIndex = 1
 
 
-            If (choofdlg.ShowDialog() = Windows.Forms.DialogResult.OK) Then
-                strSavePath = choofdlg.FileName
+            If (fileDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+                strSavePath = fileDialog.FileName
 
                 '' if extension is missing, add it
-                Dim arrExt() As String = colFileTypes(choofdlg.FilterIndex).Extention.Split("|"c)
+                Dim arrExt() As String = colFileTypes(fileDialog.FilterIndex).Extention.Split("|"c)
                 If arrExt IsNot Nothing AndAlso arrExt.Length > 0 AndAlso Not String.IsNullOrEmpty(arrExt(0)) Then
                     Dim bExtFound As Boolean = False
 
@@ -484,7 +484,7 @@ Public Class ImportExport
     Private Function MakeGifTransparent(ByVal myInputBitmap As Bitmap, ByVal myColor As Color) As Bitmap
         Dim outputBitmap As Bitmap = Nothing
 
-        Dim tmpFile As String = GetApplicationPath() & "temp_" & GerRandom(0, 9999).ToString & ".gif"
+        Dim tmpFile As String = GetApplicationPath() & "temp_" & GetRandom(0, 9999).ToString & ".gif"
         Dim img As System.Drawing.Image = Nothing
         Dim bitmapData As BitmapData = Nothing
         Dim bitmapData2 As BitmapData = Nothing
@@ -601,18 +601,18 @@ Public Class ImportExport
             Dim g As System.Drawing.Graphics
             Dim dc As System.IntPtr
             Dim hDCSrc As Integer
-            Dim hdc As Integer
-            hdc = control.Handle.ToInt32
+            Dim hwnd As Integer
+            hwnd = control.Handle.ToInt32
             bmp = New Bitmap(control.Width, control.Height)
             g = Graphics.FromImage(bmp)
             ' The window DC covers the whole window, and the copy starts at its top-left corner.
             ' GetWindowDC is paired with ReleaseDC, and GetHdc with ReleaseHdc.
-            hDCSrc = ImportExport.GetWindowDC(hdc)
+            hDCSrc = ImportExport.GetWindowDC(hwnd)
             dc = g.GetHdc
             ImportExport.BitBlt(dc.ToInt32, 0, 0, control.Width, control.Height, hDCSrc, 0, 0, ImportExport.SRCCOPY)
             g.ReleaseHdc(dc)
             g.Dispose()
-            ImportExport.ReleaseDC(hdc, hDCSrc)
+            ImportExport.ReleaseDC(hwnd, hDCSrc)
         Catch ex As Exception
             Logger.Write("Could not make screenshot : " & ex.Message, Logger.LEVEL.ERROR)
         End Try

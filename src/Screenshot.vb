@@ -197,7 +197,7 @@ Public Class Screenshot
         Dim transparentGif As Bitmap = Nothing
         ' The temporary file is written to the application folder, which therefore must be
         ' writable.
-        Dim tempFileName As String = Utility.GetApplicationPath & "temp_" & Utility.GerRandom(0, 9999).ToString & ".gif"
+        Dim tempFileName As String = Utility.GetApplicationPath & "temp_" & Utility.GetRandom(0, 9999).ToString & ".gif"
         Dim myTransparentGif As Image = Nothing
 
         Dim InputBitmapData As Imaging.BitmapData = Nothing

@@ -447,7 +447,7 @@ Partial Public Class frmMain
     ''' The string "auto" switches to automatic scaling. Any other value must be numeric, goes into
     ''' the factor text, and is then read back and multiplied by 100 for the bar.
     ''' </summary>
-    Public Sub UdpateScaleFactor(ByVal myScale As String)
+    Public Sub UpdateScaleFactor(ByVal myScale As String)
         If (myScale = "auto") Then
             chkAutomaticScale.Checked = True
         Else
@@ -771,7 +771,7 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub btnChangBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeBackColor.Click
+    Private Sub btnChangeBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeBackColor.Click
         Dim frmC As Windows.Forms.ColorDialog = New Windows.Forms.ColorDialog()
         If (frmC.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             GeometryHandler.BackColor = Utility.ColorToString(frmC.Color)

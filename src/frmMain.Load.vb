@@ -172,7 +172,7 @@ Partial Public Class frmMain
         SetValues52()
         nmrAddForm03.Value = My.Settings.MoreFormation
         SetChecked(e)
-        UdpateScaleFactor(My.Settings.Scale)
+        UpdateScaleFactor(My.Settings.Scale)
         LanguageHandler.TranslateInterface()
         p_formCreated = True
 

@@ -207,18 +207,18 @@ Partial Public Class frmMain
     End Sub
     ''' <summary>
     ''' Lookup order: the help file for the current language, then the German .chm, then no help at
-    ''' all. For "fr" the first path is DataFolder + HelpBaseName + "fr" + HELP_EXTENTION, joined
+    ''' all. For "fr" the first path is DataFolder + HelpBaseName + "fr" + HELP_EXTENSION, joined
     ''' without a separator, so DataFolder must end with one.
     ''' </summary>
     Public Sub UpdateHelpLocation()
-        Dim helpFile As String = DataFolder + My.Settings.HelpBaseName + LanguageHandler.language + HELP_EXTENTION
+        Dim helpFile As String = DataFolder + My.Settings.HelpBaseName + LanguageHandler.language + HELP_EXTENSION
         If File.Exists(helpFile) Then
             myHelpProvider.HelpNamespace = helpFile
         Else
             ' For German there is no further file to try, so a missing German file goes straight
             ' to Nothing.
-            If LanguageHandler.language <> "de" Then
-                helpFile = (DataFolder + My.Settings.HelpBaseName + "de.chm")
+            If LanguageHandler.language <> Language.GERMAN Then
+                helpFile = (DataFolder + My.Settings.HelpBaseName + Language.GERMAN + HELP_EXTENSION)
                 If File.Exists(helpFile) Then
                     myHelpProvider.HelpNamespace = helpFile
                 Else
@@ -281,19 +281,19 @@ Partial Public Class frmMain
         oSubMenu = New ToolStripMenuItem("Deutsch", Nothing, New EventHandler(AddressOf MenuLanguage))
         ' Each language item's Name is the language code that MenuLanguage stores in settings and
         ' uses to build the help file name.
-        oSubMenu.Name = "de"
+        oSubMenu.Name = Language.GERMAN
         oSubMenu.ShortcutKeys = Keys.D Or Keys.Control
         oSubLanguageMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Français", Nothing, New EventHandler(AddressOf MenuLanguage))
-        oSubMenu.Name = "fr"
+        oSubMenu.Name = Language.FRENCH
         oSubMenu.ShortcutKeys = Keys.F Or Keys.Control
         oSubLanguageMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Italiano", Nothing, New EventHandler(AddressOf MenuLanguage))
-        oSubMenu.Name = "it"
+        oSubMenu.Name = Language.ITALIAN
         oSubMenu.ShortcutKeys = Keys.I Or Keys.Control
         oSubLanguageMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("English", Nothing, New EventHandler(AddressOf MenuLanguage))
-        oSubMenu.Name = "en"
+        oSubMenu.Name = Language.ENGLISH
         oSubMenu.ShortcutKeys = Keys.E Or Keys.Control
         oSubLanguageMenu.DropDownItems.Add(oSubMenu)
         oMenuFile.DropDownItems.Add(oSubLanguageMenu)
@@ -308,7 +308,7 @@ Partial Public Class frmMain
         For iScale As Double = 1.0 To 5.0 Step 0.5
             oSubMenu = New ToolStripMenuItem(iScale.ToString(), Nothing, New EventHandler(AddressOf MenuScale))
             ' Double.ToString follows the current culture, so the item Name that reaches
-            ' My.Settings.Scale and UdpateScaleFactor may read "1.5" or "1,5".
+            ' My.Settings.Scale and UpdateScaleFactor may read "1.5" or "1,5".
             oSubMenu.Name = iScale.ToString()
             oSubLanguageMenu.DropDownItems.Add(oSubMenu)
         Next
@@ -487,7 +487,7 @@ Partial Public Class frmMain
             ' number.
             My.Settings.Scale = name
 
-            UdpateScaleFactor(name)
+            UpdateScaleFactor(name)
 
         Catch ex As Exception
             Logger.Write("Could not locate and update scale menu '" + name + "'", Logger.LEVEL.ERROR)
@@ -633,7 +633,7 @@ Partial Public Class frmMain
         Else
             ' The path logged is the one for the current language, not the German fallback that
             ' was also tried.
-            Dim helpFile As String = (DataFolder + My.Settings.HelpBaseName + LanguageHandler.language + HELP_EXTENTION)
+            Dim helpFile As String = (DataFolder + My.Settings.HelpBaseName + LanguageHandler.language + HELP_EXTENSION)
             Logger.Write("Could not open help file '" + helpFile + "'", Logger.LEVEL.WARNING)
             MessageBox.Show("No help file available", "Sorry", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If

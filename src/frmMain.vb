@@ -86,7 +86,7 @@ Partial Public Class frmMain
     ''' This is the extension of a Compiled HTML Help file, the format that
     ''' HelpProvider.HelpNamespace and Help.ShowHelp open.
     ''' </summary>
-    Private Const HELP_EXTENTION As String = ".chm"
+    Private Const HELP_EXTENSION As String = ".chm"
 #End Region
 
 

@@ -254,8 +254,8 @@ Public Class Utility
     ''' </summary>
     Private Shared ReadOnly randomGen As Random = New Random()
 
-    Public Shared Function GerRandom(min As Integer, max As Integer) As Integer
-        ' max is exclusive, so GerRandom(1, 6) returns 1 to 5.
+    Public Shared Function GetRandom(min As Integer, max As Integer) As Integer
+        ' max is exclusive, so GetRandom(1, 6) returns 1 to 5.
         Return randomGen.Next(min, max)
     End Function
 
