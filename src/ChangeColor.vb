@@ -104,7 +104,7 @@ Public Class ChangeColor
                 myIndex = myString.IndexOf(mySearch, myIndex + mySearch.Length)
             End While
         Catch ex As Exception
-            Logger.Write("Could not search index of '" & mySearch & "' in string (" & myString.Length.ToString & ") after position '" & CInt(myIndex + 1).ToString & "' : " & ex.Message, Logger.LEVEL.WARNING)
+            Logger.Write("Could not search index of '" & mySearch & "' in string (" & myString.Length.ToString & ") after position '" & (myIndex + 1).ToString & "' : " & ex.Message, Logger.LEVEL.WARNING)
         End Try
         Return myList
     End Function

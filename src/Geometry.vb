@@ -575,7 +575,7 @@ Public Class Geometry
                 filename = System.IO.Path.GetFileNameWithoutExtension(fullname)
                 ' Badge forms whose name ends in "_TARN" are left out of the list. The suffix is
                 ' compared ignoring case; the "Badges" prefix is compared exactly.
-                If Not (filename.StartsWith("Badges") And filename.ToUpper.EndsWith("_TARN".ToUpper())) Then
+                If Not (filename.StartsWith("Badges") And filename.ToUpper.EndsWith(frmMain.TARN_SUFFIX.ToUpper())) Then
                     item = New ComboItem()
                     item.id = filename
                     ' The id is the bare file name, used for translation. Value keeps the full
@@ -753,7 +753,6 @@ Public Class Geometry
                 Dim equalTag As String
                 Dim xmlitem As XmlNode
                 Dim items As XmlNodeList
-                Dim i As Byte
 
                 p_headerElement = ConvertHeaderToString(doc)
 
@@ -779,7 +778,6 @@ Public Class Geometry
                 p_dottedElement = String.Empty
                 p_linedElement = String.Empty
 
-                i = 0
                 For Each xmlitem In items
                     ' Only elements with exactly one attribute are considered. That attribute's
                     ' text is the key, whatever the attribute is called.
@@ -828,20 +826,20 @@ Public Class Geometry
                     p_GeometryColor = "#000000"
                 Else
                     'Search the color of base geometry
-                    For Each Str As KeyValuePair(Of String, String) In p_symbolDict
+                    For Each entry As KeyValuePair(Of String, String) In p_symbolDict
                         ' The first symbol in dictionary order that has a hex stroke supplies the
                         ' base colour. This check ends the loop once a colour is found.
                         If Not String.IsNullOrEmpty(p_GeometryColor) Then
                             Exit For
                         End If
                         Dim index As Integer
-                        index = Str.Value.IndexOf("stroke=" & Chr(34) & "#")
+                        index = entry.Value.IndexOf("stroke=" & Chr(34) & "#")
                         If index > -1 Then
                             ' The text stroke="# is 9 characters long, so index + 8 points at the
                             ' "#". The 7 characters taken are "#" plus six hex digits:
                             ' stroke="#1a2b3c" gives "#1a2b3c". If fewer than 7 characters remain,
                             ' Substring throws and the load ends in the log below.
-                            p_GeometryColor = Str.Value.Substring(index + 8, 7)
+                            p_GeometryColor = entry.Value.Substring(index + 8, 7)
                         End If
                     Next
                 End If
@@ -874,7 +872,6 @@ Public Class Geometry
                 Dim equalTag As String
                 Dim xmlitem As XmlNode
                 Dim items As XmlNodeList
-                Dim i As Byte
 
                 p_headerElement03 = ConvertHeaderToString(doc)
 
@@ -900,7 +897,6 @@ Public Class Geometry
                 p_beschaedigtElement03 = String.Empty
                 p_zerstoertElement03 = String.Empty
 
-                i = 0
                 For Each xmlitem In items
                     If xmlitem.Name = My.Settings.GeometryTag AndAlso xmlitem.Attributes.Count = 1 Then
                         equalTag = xmlitem.Attributes(0).InnerText
@@ -966,14 +962,14 @@ Public Class Geometry
                     p_GeometryColor03 = "#000000"
                 Else
                     'Search the color of base geometry
-                    For Each Str As KeyValuePair(Of String, String) In p_symbolDict03
+                    For Each entry As KeyValuePair(Of String, String) In p_symbolDict03
                         If Not String.IsNullOrEmpty(p_GeometryColor03) Then
                             Exit For
                         End If
                         Dim index As Integer
-                        index = Str.Value.IndexOf("stroke=" & Chr(34) & "#")
+                        index = entry.Value.IndexOf("stroke=" & Chr(34) & "#")
                         If index > -1 Then
-                            p_GeometryColor03 = Str.Value.Substring(index + 8, 7)
+                            p_GeometryColor03 = entry.Value.Substring(index + 8, 7)
                         End If
                     Next
                 End If
@@ -1085,18 +1081,18 @@ Public Class Geometry
         lang = frmMain.LanguageHandler
         sSymbol = String.Empty
         Dim searchLower As String = search.ToLower
-        Dim myStr1 As String
-        Dim myStr2 As String
+        Dim translation As String
+        Dim notFoundText As String
         For Each myStr As KeyValuePair(Of String, String) In p_symbolDict
-            myStr1 = lang.GetSymbolTranslation(myStr.Key)
-            If myStr1.ToLower.IndexOf(searchLower) > -1 Then
+            translation = lang.GetSymbolTranslation(myStr.Key)
+            If translation.ToLower.IndexOf(searchLower) > -1 Then
                 If String.IsNullOrEmpty(sSymbol) Then
                     sSymbol = myStr.Key
                 End If
                 Dim item As ComboItem
                 item = New ComboItem
                 item.id = myStr.Key
-                item.Translation = myStr1
+                item.Translation = translation
                 cmbo.Items.Add(item)
             End If
         Next
@@ -1105,17 +1101,17 @@ Public Class Geometry
             ' Italian uses the English text, as does any other language.
             Select Case lang.language
                 Case Language.GERMAN
-                    myStr2 = "nicht gefunden"
+                    notFoundText = "nicht gefunden"
                 Case Language.FRENCH
-                    myStr2 = "pas trouvé"
+                    notFoundText = "pas trouvé"
                 Case Language.ITALIAN
-                    myStr2 = "not found"
+                    notFoundText = "not found"
                 Case Else
-                    myStr2 = "not found"
+                    notFoundText = "not found"
             End Select
             ' This entry's id is "notfound", so a caller reading the selected id gets that string
             ' instead of a symbol key.
-            cmbo.Items.Add(New ComboItem("notfound", myStr2, ""))
+            cmbo.Items.Add(New ComboItem("notfound", notFoundText, ""))
             cmbo.SelectedIndex = 0
         Else
             ' Opening the drop-down shows the matches at once.
@@ -1220,30 +1216,30 @@ Public Class Geometry
 
         lang = frmMain.LanguageHandler
         sSymbol = String.Empty
-        Dim myStr1 As String
-        Dim myStr2 As String
+        Dim translation As String
+        Dim notFoundText As String
         For Each myStr As KeyValuePair(Of String, String) In p_symbolDict03
-            myStr1 = lang.GetSymbol03Translation(myStr.Key)
-            If myStr1.ToLower.IndexOf(search.ToLower) > -1 Then
+            translation = lang.GetSymbol03Translation(myStr.Key)
+            If translation.ToLower.IndexOf(search.ToLower) > -1 Then
                 If String.IsNullOrEmpty(sSymbol) Then
                     sSymbol = myStr.Key
                 End If
-                cmbo.Items.Add(New ComboItem(myStr.Key, myStr1, ""))
+                cmbo.Items.Add(New ComboItem(myStr.Key, translation, ""))
             End If
         Next
         Utility.SetComboId(cmbo, sSymbol)
         If String.IsNullOrEmpty(sSymbol) Then
             Select Case lang.language
                 Case Language.GERMAN
-                    myStr2 = "nicht gefunden"
+                    notFoundText = "nicht gefunden"
                 Case Language.FRENCH
-                    myStr2 = "pas trouvé"
+                    notFoundText = "pas trouvé"
                 Case Language.ITALIAN
-                    myStr2 = "not found"
+                    notFoundText = "not found"
                 Case Else
-                    myStr2 = "not found"
+                    notFoundText = "not found"
             End Select
-            cmbo.Items.Add(New ComboItem("notfound", myStr2, ""))
+            cmbo.Items.Add(New ComboItem("notfound", notFoundText, ""))
             cmbo.SelectedIndex = 0
         Else
             cmbo.DroppedDown = True

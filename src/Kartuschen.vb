@@ -63,7 +63,7 @@ Public Class Kartuschen
         sb.Append(My.Application.Info.ProductName + " ")
         sb.Append(My.Application.Info.Version.ToString + " ")
         sb.Append(Date.Now.ToString("dd.MM.yyyy") + " ")
-        sb.Append(frmMain.LanguageHandler.language.ToString + " ")
+        sb.Append(frmMain.LanguageHandler.language + " ")
         sb.Append(Kartuschen.ID + " ")
         sb.Append(Encode(frmMain.txtUebungsDatum.Text) + " ")
         sb.Append(Encode(frmMain.txtUebungsOrganisation.Text) + " ")

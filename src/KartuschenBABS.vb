@@ -68,7 +68,7 @@ Public Class KartuschenBABS
         ' characters and no space.
         sb.Append(Date.Now.ToString("dd.MM.yyyy") & " ")
         'aktuelle Sprache
-        sb.Append(frmMain.LanguageHandler.language.ToString & " ")
+        sb.Append(frmMain.LanguageHandler.language & " ")
 
         ' From here on, the position of each value is the tag's layout. Inserting or moving one
         ' shifts every later value.

@@ -611,8 +611,7 @@ Public Class Language
                                 ' The form needs its own check because FindControl searches only
                                 ' the children of the control it is given.
                                 If name.ToLower = "frmmain" Then
-                                    Dim translation As String = Me.GetInterfaceTranslation(name)
-                                    frmMain.Text = translation
+                                    frmMain.Text = Me.GetInterfaceTranslation(name)
                                 End If
 
                             End If
@@ -781,16 +780,11 @@ Public Class Language
     ''' Fixed German text, returned whatever the current language.
     ''' </summary>
     Public Function GetRegisterBody() As String
-        Dim myBody As String = String.Empty
-        myBody = "Bitte mich registrieren um von zukünftigen Updates und Erneuerungen zu profitieren!"
-
-        Return myBody
+        Return "Bitte mich registrieren um von zukünftigen Updates und Erneuerungen zu profitieren!"
     End Function
 
     Public Function GetSupportBody() As String
-        Dim mybody As String = String.Empty
-        mybody = "Bitte um Support!"
-        Return mybody
+        Return "Bitte um Support!"
     End Function
 
 #End Region

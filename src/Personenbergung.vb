@@ -50,7 +50,7 @@ Public Class Personenbergung
 		importTag.Append(Date.Now.ToString("dd.MM.yyyy") & " ")
 
 		'Sprache
-		importTag.Append(frmMain.LanguageHandler.language.ToString & " ")
+		importTag.Append(frmMain.LanguageHandler.language & " ")
 
 		'Symbolart
 		importTag.Append(Personenbergung.ID & " ")

@@ -167,7 +167,7 @@ Public Class SVG
         symbol = symbol + My.Application.Info.Version.ToString() + " "
         ' Fixed format, so the date field has the same shape under every culture.
         symbol = symbol + Date.Now.ToString("dd.MM.yyyy") + " "
-        symbol = symbol + frmMain.LanguageHandler.language.ToString() + " "
+        symbol = symbol + frmMain.LanguageHandler.language + " "
         symbol = symbol + Utility.Encode(Utility.GetComboActualId(frmMain.cmboForm)) + " "
         symbol = symbol + Utility.Encode(Utility.GetComboActualId(frmMain.cmboSymbol)) + " "
         symbol = symbol + Utility.Encode(Utility.GetComboActualId(frmMain.cmboHierarchy)) + " "
@@ -281,8 +281,8 @@ Public Class SVG
         myXMlWidth = myXMLHeader.GetElementsByTagName("svg")
         ' Only the first svg element is read. A missing width or height attribute throws here, and
         ' CreateSymbol then returns an empty string.
-        width = CStr(myXMlWidth(0).Attributes("width").InnerXml).ToLower()
-        height = CStr(myXMlWidth(0).Attributes("height").InnerXml).ToLower()
+        width = myXMlWidth(0).Attributes("width").InnerXml.ToLower()
+        height = myXMlWidth(0).Attributes("height").InnerXml.ToLower()
         ' Only a trailing px is removed, after lowering, so "120PX" becomes 120. Any other unit
         ' throws. SVG numbers use a decimal point whatever the culture.
         RemovesFromEnd(width, "px")
@@ -458,7 +458,7 @@ Public Class SVG
         Dim transform As String = String.Empty
         Dim converter As Double = 1.0
         Dim resizeFactor As Double
-        Dim symbolHeigth As Integer
+        Dim symbolHeight As Integer
         Dim symbolWidth As Integer
 
         ' Armee95 test
@@ -471,13 +471,13 @@ Public Class SVG
         ' calculates the actual scale factor
         If frmMain.chkAutomaticScale.Checked Then
             symbolWidth = SVGPreview.SVGControl.Width
-            symbolHeigth = SVGPreview.SVGControl.Height
+            symbolHeight = SVGPreview.SVGControl.Height
             ' viewBox height percentage
-            If CDbl((100 / symbolHeigth) * myHeight) < CDbl((100 / symbolWidth) * myWidth) Then
+            If (100 / symbolHeight) * myHeight < (100 / symbolWidth) * myWidth Then
                 ' width is out of the viewbox first, scale width only
                 converter = symbolWidth / myWidth
             Else
-                converter = symbolHeigth / myHeight
+                converter = symbolHeight / myHeight
             End If
         Else
             ' get the value from the scaleBar, take a percentage Value and get the converter
@@ -550,7 +550,7 @@ Public Class SVG
             End If
         End If
 
-        Return CDbl(factor)
+        Return factor
     End Function
 
 
@@ -566,7 +566,6 @@ Public Class SVG
     Private Function CreateSymbolBody(ByRef myWidth As Double, ByRef myHeight As Double, ByRef myXTranslation As Double, ByRef myYTRanslation As Double) As String
 
         Dim body As String = String.Empty
-        Dim header1 As String
         Dim header2 As String
         Dim header As String
         Dim stab As String
@@ -580,7 +579,7 @@ Public Class SVG
         Dim pos2 As Double
         Dim pos3 As Double
         Dim pos4 As Double
-        Dim lenght As Integer
+        Dim length As Integer
         Dim viewBox As Double
         Dim list As List(Of Double)
         Dim translation As Integer
@@ -678,16 +677,16 @@ Public Class SVG
                     ' geometry, margin and shift together widens the symbol.
                     If startX > 0 Then
                         If viewBox > textLength + My.Settings.SymbolMargin + startX Then
-                            lenght = CInt(viewBox - (textLength + My.Settings.SymbolMargin + startX))
+                            length = CInt(viewBox - (textLength + My.Settings.SymbolMargin + startX))
                             ' The excess becomes the x translation, so the start of the
                             ' right-aligned K text stays inside the view on the left.
-                            myXTranslation = lenght
-                            myWidth = myWidth + lenght
+                            myXTranslation = length
+                            myWidth = myWidth + length
                         End If
                     Else
-                        lenght = CInt(viewBox - textLength)
-                        myXTranslation = lenght
-                        myWidth = myWidth + lenght
+                        length = CInt(viewBox - textLength)
+                        myXTranslation = length
+                        myWidth = myWidth + length
                     End If
                 End If
             End If
@@ -840,7 +839,7 @@ Public Class SVG
 
             ' Rows stack upward from pos3, with a gap of size between them and one font height per
             ' row.
-            Dim size As Double = (CDbl(myHeight) * My.Settings.TextFactor - CDbl(p_fontSize) * 3.0) / 2.0
+            Dim size As Double = (myHeight * My.Settings.TextFactor - CDbl(p_fontSize) * 3.0) / 2.0
 
             pos4 = myHeight - 7.0
             pos3 = myHeight - 15.0
@@ -849,7 +848,7 @@ Public Class SVG
 
         ElseIf type = "International" Then
 
-            Dim size As Double = (CDbl(myHeight) * My.Settings.TextFactor - CDbl(p_fontSize) * 3.0) / 2.0
+            Dim size As Double = (myHeight * My.Settings.TextFactor - CDbl(p_fontSize) * 3.0) / 2.0
             ' The substring checks on the form id are case-sensitive.
             If form.Contains("unknown") OrElse form.Contains("hostile") OrElse form.Contains("MOOTW") Then
                 pos4 = myHeight - 4.0
@@ -907,7 +906,7 @@ Public Class SVG
         Else
 
             ' default standard 2525
-            Dim size As Double = ((CDbl(myHeight) * My.Settings.TextFactor) - (CDbl(p_fontSize) * 3.0)) / 2.0
+            Dim size As Double = ((myHeight * My.Settings.TextFactor) - (CDbl(p_fontSize) * 3.0)) / 2.0
             If form.Contains("Gegner") Then
                 pos4 = myHeight - 4.0
             Else
@@ -969,7 +968,7 @@ Public Class SVG
     ''' <remarks></remarks>
     Private Function GetApproxTextWidth(ByVal text As String) As Double
 
-        Dim lenghtPixel As Double = 0
+        Dim lengthPixel As Double = 0
 
         If Not String.IsNullOrEmpty(text) Then
 
@@ -978,11 +977,11 @@ Public Class SVG
             ' Takes the label width right after setting its text, so the label font must be
             ' current; empty text gives 0. Example: a label 50 pixels wide gives 50 * 1.3 - 3 =
             ' 62.
-            lenghtPixel = frmMain.labelTest.Width * 1.3 - 3
+            lengthPixel = frmMain.labelTest.Width * 1.3 - 3
 
         End If
 
-        Return lenghtPixel
+        Return lengthPixel
 
     End Function
 

@@ -8,7 +8,7 @@ Public Class SVG03
 
   Private p_fontSize As Double = 27.5
   Private p_fontFamily As String
-  Private p_fontStrech As String
+  Private p_fontStretch As String
   Private p_doubleFontString As String
   Private p_positionDict03 As New Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, String)))
   Private myColorHandler As ChangeColor = Nothing
@@ -25,10 +25,10 @@ Public Class SVG03
 
     If My.Settings.WithActiveXWebBrowser Then
       p_fontFamily = "ArialNarrow"
-      p_fontStrech = ""
+      p_fontStretch = ""
     Else
       p_fontFamily = "Arial"
-      p_fontStrech = "narrower"
+      p_fontStretch = "narrower"
     End If
 
     ' The test label always uses Arial at the base pixel size, whichever family the SVG gets, so
@@ -43,8 +43,8 @@ Public Class SVG03
     frmMain.Cursor = Cursors.WaitCursor
 
     Dim geom, header As String
-    Dim symbolName As String = String.Empty
-    Dim moveByX, moveByY As Double
+    Dim symbol As String = String.Empty
+    Dim width, height As Double
     Dim xmlHeader As XmlDocument
 
     Try
@@ -56,13 +56,13 @@ Public Class SVG03
 
       xmlHeader = ConvertHeaderToXml(header)
 
-      moveByX = 0.0
+      width = 0.0
 
-      moveByY = 0.0
+      height = 0.0
 
       ' The original symbol size must be read here, before AdjustSizeToWindow replaces the width
       ' and height attributes with the preview window size.
-      ExtractSizeFromHeader(xmlHeader, moveByX, moveByY)
+      ExtractSizeFromHeader(xmlHeader, width, height)
 
 
       AdjustSizeToWindow(xmlHeader)
@@ -82,19 +82,19 @@ Public Class SVG03
       End If
 
       geom = CreateBody()
-      Dim transformTag As String = CreateTransformTag(moveByX, moveByY)
+      Dim transformTag As String = CreateTransformTag(width, height)
 
-      symbolName &= header
+      symbol &= header
 
-      symbolName &= Environment.NewLine
-      symbolName &= transformTag
-      symbolName &= Environment.NewLine
-      symbolName &= geom
+      symbol &= Environment.NewLine
+      symbol &= transformTag
+      symbol &= Environment.NewLine
+      symbol &= geom
 
-      symbolName &= "</g>"
-      symbolName &= Environment.NewLine
+      symbol &= "</g>"
+      symbol &= Environment.NewLine
 
-      symbolName &= My.Settings.SVGEndTag
+      symbol &= My.Settings.SVGEndTag
 
     Catch ex As Exception
       ' Every failing step runs before the pieces are joined, so the caller receives an empty
@@ -104,7 +104,7 @@ Public Class SVG03
       frmMain.Cursor = Cursors.Default
     End Try
 
-    Return symbolName
+    Return symbol
 
   End Function
 
@@ -338,7 +338,7 @@ Public Class SVG03
     If begin > -1 And last > -1 And begin < last Then
       ' An empty stretch marks the ActiveX case from DeclareFontStyle, where the narrow face is
       ' chosen by family name instead.
-      If p_fontStrech = "" Then
+      If p_fontStretch = "" Then
 
         fonttemplate = My.Settings.StyleBeginTag &
                        Environment.NewLine &
@@ -357,13 +357,13 @@ Public Class SVG03
                        Environment.NewLine &
                        ".fnt0 {font-weight:bold;font-size:" & myFontSize.ToString(CultureInfo.InvariantCulture) &
                             "px;font-family:'" & p_fontFamily &
-                            "';font-stretch:" & p_fontStrech &
+                            "';font-stretch:" & p_fontStretch &
                             ";fill:" & myFontColor & "}" &
                        Environment.NewLine &
                        My.Settings.StyleEndTag
         p_doubleFontString = "font-weight=""bold"" font-size=""" & (myFontSize * 1.5).ToString(CultureInfo.InvariantCulture) &
                              "px"" font-family=""'" & p_fontFamily &
-                             "'"" font-stretch=""" & p_fontStrech &
+                             "'"" font-stretch=""" & p_fontStretch &
                              """ fill=""" & myFontColor & """"
 
 
@@ -415,7 +415,7 @@ Public Class SVG03
     Dim translateX As Double = 0
     ' Reset to 0 so a formation without positions keeps no earlier translation.
     My.Settings.getXtranslate = translateX
-    Dim otherPosX As Double
+    Dim leftOverhang As Double
 
     If p_positionDict03.ContainsKey(actualId) Then
 
@@ -456,8 +456,8 @@ Public Class SVG03
       Dim xLeftEdgePos = Double.Parse(myDict("txtLBedge")(XCOORD), CultureInfo.InvariantCulture)
       Dim xRightEdgePos = Double.Parse(myDict("txtRBedge")(XCOORD), CultureInfo.InvariantCulture)
 
-      otherPosX = 0
-      Dim otherPosY As Double = 0
+      leftOverhang = 0
+      Dim rightOverhang As Double = 0
       Dim LeftText, RightText As String
 
       For Each element In myDict.Keys
@@ -481,7 +481,7 @@ Public Class SVG03
             LeftText = frmMain.txtLBedge.Text
           End If
 
-          otherPosX = Math.Max(GetApproxTextWidth(LeftText), otherPosX)
+          leftOverhang = Math.Max(GetApproxTextWidth(LeftText), leftOverhang)
 
         ElseIf element.Contains("R") Then
 
@@ -499,9 +499,9 @@ Public Class SVG03
             RightText = frmMain.txtRBedge.Text
           End If
 
-          ' otherPosY collects the widest right-side text, widened by the X formation shift
+          ' rightOverhang collects the widest right-side text, widened by the X formation shift
           ' because CreateBody moves right texts by that shift.
-          otherPosY = Math.Max(ShiftPositionForAddFormations(GetApproxTextWidth(RightText), XCOORD), otherPosY)
+          rightOverhang = Math.Max(ShiftPositionForAddFormations(GetApproxTextWidth(RightText), XCOORD), rightOverhang)
 
         End If
 
@@ -539,15 +539,15 @@ Public Class SVG03
 
           If frmMain.rdoLeft03.Checked Then
 
-            otherPosY = Math.Max(ActTextWidth - edgeTextlen, otherPosY)
+            rightOverhang = Math.Max(ActTextWidth - edgeTextlen, rightOverhang)
           ElseIf frmMain.rdoRight03.Checked Then
 
-            otherPosX = Math.Max(ActTextWidth - edgeTextlen, otherPosX)
+            leftOverhang = Math.Max(ActTextWidth - edgeTextlen, leftOverhang)
           Else
 
             Dim difference As Double = (ActTextWidth - edgeTextlen) / 2
-            otherPosX = Math.Max(difference, otherPosX)
-            otherPosY = Math.Max(difference, otherPosY)
+            leftOverhang = Math.Max(difference, leftOverhang)
+            rightOverhang = Math.Max(difference, rightOverhang)
 
           End If
 
@@ -555,7 +555,7 @@ Public Class SVG03
       Next element
 
       If Not xLeftEdgePos = 0 Then
-        translateX = -(xLeftEdgePos - otherPosX)
+        translateX = -(xLeftEdgePos - leftOverhang)
 
 
         ' Stores the left edge alone, without the text overhang. The overview is refreshed only
@@ -569,7 +569,7 @@ Public Class SVG03
         If Not xRightEdgePos = 0 Then
           ' Total width is the edge span plus the left and right overhangs. Example: edges 50 and
           ' 250 with overhangs 30 and 40 give 270.
-          width = xRightEdgePos - xLeftEdgePos + otherPosX + otherPosY
+          width = xRightEdgePos - xLeftEdgePos + leftOverhang + rightOverhang
 
         Else
           ' Without a right edge the header width is only widened by the left shift.
@@ -577,7 +577,7 @@ Public Class SVG03
         End If
       Else
         If Not xRightEdgePos = 0 Then
-          width = xRightEdgePos + otherPosY
+          width = xRightEdgePos + rightOverhang
 
         End If
 
@@ -669,7 +669,7 @@ Public Class SVG03
 
       If frmMain.GeometryHandler.MoreFormationRight03 Then
         If Achse = XCOORD Then
-          Return CDbl(Koordinate) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2))
+          Return Koordinate + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2))
         Else
           Return Koordinate
         End If
@@ -677,10 +677,10 @@ Public Class SVG03
         If Achse = XCOORD Then
           Return Koordinate
         Else
-          Return CDbl(Koordinate) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2))
+          Return Koordinate + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT * Math.Sqrt(2))
         End If
       ElseIf frmMain.GeometryHandler.MoreFormationDiag03 Then
-        Return CDbl(Koordinate) + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT)
+        Return Koordinate + (CDbl(frmMain.nmrAddForm03.Value) * FORMATIONSHIFT)
       Else
         Return Koordinate
       End If
@@ -701,7 +701,7 @@ Public Class SVG03
 
     Dim body As String = String.Empty
     Dim myDict As Dictionary(Of String, Dictionary(Of String, String))
-    Dim geomDotted, geomLined, geomZerstoert, geomBeschaedigt, geomStab, geomLOG, geomMoreForm, geomSymbol, geomLinedStabform, geomDottedStabform As String
+    Dim geomDottedStab, geomLinedStab, geomZerstoert, geomBeschaedigt, geomStab, geomLOG, geomMoreForm, geomSymbol, geomLined, geomDotted As String
 
     Dim actualIdHier As String = Utility.GetComboActualId(frmMain.cmboHierarchy03)
     Dim actualIdForm As String = String.Empty
@@ -723,9 +723,9 @@ Public Class SVG03
     If frmMain.nmrAddForm03.Value > 0 Then
 
       If frmMain.chkDotted03.Checked Then
-        actualIdForm = My.Settings.FormationSchattenGestrichelt.ToString() & addFormAddin & CStr(frmMain.nmrAddForm03.Value)
+        actualIdForm = My.Settings.FormationSchattenGestrichelt & addFormAddin & CStr(frmMain.nmrAddForm03.Value)
       Else
-        actualIdForm = My.Settings.FormationSchattenAusgezogen.ToString() & addFormAddin & CStr(frmMain.nmrAddForm03.Value)
+        actualIdForm = My.Settings.FormationSchattenAusgezogen & addFormAddin & CStr(frmMain.nmrAddForm03.Value)
       End If
     End If
 
@@ -737,10 +737,10 @@ Public Class SVG03
     geomMoreForm = frmMain.GeometryHandler.GetMoreFormationElement03(actualIdForm)
     geomSymbol = frmMain.GeometryHandler.GetSymbolElement03(actualIdSymbol)
 
-    geomLined = frmMain.GeometryHandler.LinedStab03
-    geomDotted = frmMain.GeometryHandler.DottedStab03
-    geomDottedStabform = frmMain.GeometryHandler.Dotted03
-    geomLinedStabform = frmMain.GeometryHandler.Lined03
+    geomLinedStab = frmMain.GeometryHandler.LinedStab03
+    geomDottedStab = frmMain.GeometryHandler.DottedStab03
+    geomDotted = frmMain.GeometryHandler.Dotted03
+    geomLined = frmMain.GeometryHandler.Lined03
 
     geomStab = frmMain.GeometryHandler.Stabform03
     geomLOG = frmMain.GeometryHandler.Logistikform03
@@ -771,18 +771,18 @@ Public Class SVG03
 
     If frmMain.chkStab03.Checked Then
       If frmMain.chkDotted03.Checked Then
-        body += geomDotted
+        body += geomDottedStab
       Else
-        body += geomLined
+        body += geomLinedStab
       End If
       body += Environment.NewLine
     End If
 
     If frmMain.chkDotted03.Checked Then
-      body += geomDottedStabform
+      body += geomDotted
       body += Environment.NewLine
     Else
-      body += geomLinedStabform
+      body += geomLined
       body += Environment.NewLine
 
     End If
@@ -847,9 +847,7 @@ Public Class SVG03
           ElseIf nameVarElement = "txtLT" And (frmMain.GeometryHandler.WithTxtLT) Then
             body &= "<text id=""" & nameVarElement & """ x=""" & locationX & """ y=""" & locationY & """ text-anchor=""" & textAlignment & """ class=""fnt0"">" & Utility.Convert(frmMain.txtLT.Text) & "</text>" & Environment.NewLine
           ElseIf nameVarElement = "txtLM" And (frmMain.GeometryHandler.WithTxtLM) Then
-            Dim myText As String = frmMain.txtLM.Text
-
-            body &= "<text id=""" & nameVarElement & """ x=""" & locationX & """ y=""" & locationY & """ text-anchor=""" & textAlignment & """ class=""fnt0"">" & Utility.Convert(myText) & "</text>" & Environment.NewLine
+            body &= "<text id=""" & nameVarElement & """ x=""" & locationX & """ y=""" & locationY & """ text-anchor=""" & textAlignment & """ class=""fnt0"">" & Utility.Convert(frmMain.txtLM.Text) & "</text>" & Environment.NewLine
           ElseIf nameVarElement = "txtLB" And (frmMain.GeometryHandler.WithTxtLB) Then
             body &= "<text id=""" & nameVarElement & """ x=""" & locationX & """ y=""" & locationY & """ text-anchor=""" & textAlignment & """ class=""fnt0"">" & Utility.Convert(frmMain.txtLB.Text) & "</text>" & Environment.NewLine
           ElseIf nameVarElement = "txtLBedge" And (frmMain.GeometryHandler.WithTxtLBedge) Then
@@ -1067,7 +1065,7 @@ Public Class SVG03
   Public Sub LoadPositionDictionary()
 
     Try
-      LoadPositionDictionary2(p_positionDict03, frmMain.DataFolder & My.Settings.TextPositionsFile03)
+      ReadPositionFile(p_positionDict03, frmMain.DataFolder & My.Settings.TextPositionsFile03)
     Catch ex As Exception
       Logger.Write("Could not load text positions XML ('" & frmMain.DataFolder & My.Settings.TextPositionsFile03 & "') : " & ex.Message,
                                           Logger.LEVEL.CRITICAL)
@@ -1081,11 +1079,11 @@ Public Class SVG03
   ''' exactly one attribute are read, and the first entry for a duplicate id wins. A second x or y
   ''' inside one field throws from Add.
   ''' </summary>
-  Private Sub LoadPositionDictionary2(ByRef positionsDict As Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, String))), ByVal positionsFile As String)
+  Private Sub ReadPositionFile(ByRef positionsDict As Dictionary(Of String, Dictionary(Of String, Dictionary(Of String, String))), ByVal positionsFile As String)
 
     If IO.File.Exists(positionsFile) Then
       Dim coordinate As XmlNode
-      Dim actualFormationId, varFBid As String
+      Dim actualFormationId, fieldId As String
       Dim actualXmlTextPosition, actualXmlCoordinates As XmlNode
       Dim xmlTextPositionList As XmlNodeList
       '<text_positions id="">
@@ -1104,13 +1102,13 @@ Public Class SVG03
             positionsDict.Add(actualFormationId, New Dictionary(Of String, Dictionary(Of String, String)))
             For Each actualXmlCoordinates In actualXmlTextPosition
               If actualXmlCoordinates.Attributes.Count = 1 Then
-                varFBid = actualXmlCoordinates.Attributes(0).InnerText
-                If Not positionsDict(actualFormationId).ContainsKey(varFBid) Then
-                  positionsDict(actualFormationId).Add(varFBid, New Dictionary(Of String, String))
+                fieldId = actualXmlCoordinates.Attributes(0).InnerText
+                If Not positionsDict(actualFormationId).ContainsKey(fieldId) Then
+                  positionsDict(actualFormationId).Add(fieldId, New Dictionary(Of String, String))
                   For Each coordinate In actualXmlCoordinates
                     If IsCoordinateValid(coordinate.Name) Then
                       ' Names are stored lowercased to match XCOORD and YCOORD.
-                      positionsDict(actualFormationId)(varFBid).Add(coordinate.Name.ToLower, coordinate.InnerText)
+                      positionsDict(actualFormationId)(fieldId).Add(coordinate.Name.ToLower, coordinate.InnerText)
                     End If
                   Next coordinate
                 End If

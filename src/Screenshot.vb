@@ -109,7 +109,7 @@ Public Class Screenshot
 
                 Logger.Write("Try to make screenshot (take " & i.ToString & ")", Logger.LEVEL.DEBUG)
                 If screenshot IsNot Nothing Then screenshot.Dispose()
-                screenshot = GetBitmpaFromControl(_browser)
+                screenshot = GetBitmapFromControl(_browser)
 
                 Application.DoEvents()
 
@@ -161,7 +161,7 @@ Public Class Screenshot
     ''' Returns Nothing if the capture fails. The bitmap has the control's client size and the
     ''' default 32bpp ARGB format that IsBitmapEmpty and FindBorders require.
     ''' </summary>
-    Private Function GetBitmpaFromControl(control As WebBrowser) As Bitmap
+    Private Function GetBitmapFromControl(control As WebBrowser) As Bitmap
 
         Dim bitmap As Bitmap = Nothing
 
@@ -198,7 +198,7 @@ Public Class Screenshot
         ' The temporary file is written to the application folder, which therefore must be
         ' writable.
         Dim tempFileName As String = Utility.GetApplicationPath & "temp_" & Utility.GetRandom(0, 9999).ToString & ".gif"
-        Dim myTransparentGif As Image = Nothing
+        Dim tempGif As Image = Nothing
 
         Dim InputBitmapData As Imaging.BitmapData = Nothing
         Dim OutputBitmapData As Imaging.BitmapData = Nothing
@@ -209,11 +209,11 @@ Public Class Screenshot
             myInputBitmap.Save(tempFileName, Imaging.ImageFormat.Gif)
             ' Image.FromFile keeps the file locked until the image is disposed. That is why
             ' Dispose comes before File.Delete.
-            myTransparentGif = Image.FromFile(tempFileName)
+            tempGif = Image.FromFile(tempFileName)
 
             ' grab the palette so we can rebuild the transparent CREATE A NEW 8-BIT GRAY BITMAP
 
-            Dim myOldPalette As Imaging.ColorPalette = myTransparentGif.Palette
+            Dim myOldPalette As Imaging.ColorPalette = tempGif.Palette
             transparentGif = New Bitmap(myInputBitmap.Width, myInputBitmap.Height, Imaging.PixelFormat.Format8bppIndexed)
             ' Palette returns a copy, so the edits only take effect once the palette is assigned
             ' back to transparentGif.Palette.
@@ -222,35 +222,35 @@ Public Class Screenshot
             ' REBUILD THE COLOR PALETTE
             Dim argbColor As Integer = myColor.ToArgb
             Dim argbCurrent As Color
-            Dim intTransGIF As Integer = 0
-            Dim intTransNew As Integer = -1
+            Dim paletteIndex As Integer = 0
+            Dim transparentIndex As Integer = -1
 
             ' find the transparent color position in the palette
             For Each argbCurrent In myOldPalette.Entries
                 ' The loop does not stop at a match, so with duplicate colours the last matching
                 ' index becomes transparent.
                 If argbCurrent.ToArgb = argbColor Then
-                    intTransNew = intTransGIF
+                    transparentIndex = paletteIndex
                 End If
-                intTransGIF += 1
+                paletteIndex += 1
             Next
 
             ' rebuild the new palette with the original colors plus alpha
-            intTransGIF = 0
+            paletteIndex = 0
             For Each argbCurrent In myOldPalette.Entries
-                myNewPalette.Entries(intTransGIF) = Color.FromArgb(255, argbCurrent)
-                intTransGIF += 1
+                myNewPalette.Entries(paletteIndex) = Color.FromArgb(255, argbCurrent)
+                paletteIndex += 1
             Next
 
             ' set the transparent color position in the new palette, if the colour is in it
-            If intTransNew > -1 Then myNewPalette.Entries(intTransNew) = Color.FromArgb(0, myOldPalette.Entries(intTransNew))
+            If transparentIndex > -1 Then myNewPalette.Entries(transparentIndex) = Color.FromArgb(0, myOldPalette.Entries(transparentIndex))
 
             ' assign the new palette to the new GIF
             transparentGif.Palette = myNewPalette
 
             ' NOW COPY THE ORIGINAL GIF TO THE NEW GIF, using the new palette for colors
 
-            InputBitmapData = DirectCast(myTransparentGif, Bitmap).LockBits(New Rectangle(0, 0, myInputBitmap.Width, myInputBitmap.Height), Imaging.ImageLockMode.ReadOnly, myTransparentGif.PixelFormat)
+            InputBitmapData = DirectCast(tempGif, Bitmap).LockBits(New Rectangle(0, 0, myInputBitmap.Width, myInputBitmap.Height), Imaging.ImageLockMode.ReadOnly, tempGif.PixelFormat)
             ' Both images are 8 bits per pixel, so the copy is one byte per pixel. Each row is
             ' addressed through its own stride because rows are padded to 4 bytes: a width of 301
             ' gives a stride of 304.
@@ -265,23 +265,23 @@ Public Class Screenshot
             Next
 
             ' NOW SWAP GIFS - Important! Close all three bitmaps
-            DirectCast(myTransparentGif, Bitmap).UnlockBits(InputBitmapData)
+            DirectCast(tempGif, Bitmap).UnlockBits(InputBitmapData)
             transparentGif.UnlockBits(OutputBitmapData)
-            myTransparentGif.Dispose()
+            tempGif.Dispose()
 
             System.IO.File.Delete(tempFileName)
 
         Catch ex As Exception
             ' make sure resource are cleaned up
             Try
-                If InputBitmapData IsNot Nothing AndAlso myTransparentGif IsNot Nothing Then
-                    DirectCast(myTransparentGif, Bitmap).UnlockBits(InputBitmapData)
+                If InputBitmapData IsNot Nothing AndAlso tempGif IsNot Nothing Then
+                    DirectCast(tempGif, Bitmap).UnlockBits(InputBitmapData)
                 End If
                 If OutputBitmapData IsNot Nothing AndAlso transparentGif IsNot Nothing Then
                     transparentGif.UnlockBits(OutputBitmapData)
                 End If
-                If myTransparentGif IsNot Nothing Then
-                    myTransparentGif.Dispose()
+                If tempGif IsNot Nothing Then
+                    tempGif.Dispose()
                 End If
                 If System.IO.File.Exists(tempFileName) Then
                     System.IO.File.Delete(tempFileName)
@@ -369,9 +369,9 @@ Public Class Screenshot
     ''' </summary>
     Private Sub FindBorders(myBitmap As Bitmap, ByRef left As Integer, ByRef top As Integer, ByRef right As Integer, ByRef bottom As Integer, backgroundColor As Color)
 
-        Dim backgroundColorInColor As Integer = backgroundColor.ToArgb
+        Dim backgroundArgb As Integer = backgroundColor.ToArgb
         Dim currentSide As String = String.Empty
-        Dim MySymTaZGeneratorBorderLength As Integer = SVGPreview.Border
+        Dim border As Integer = SVGPreview.Border
         Dim x As Integer
         Dim y As Integer
         Dim found As Boolean
@@ -387,9 +387,9 @@ Public Class Screenshot
             'Left
             currentSide = "left"
             found = False
-            For x = MySymTaZGeneratorBorderLength To myBitmap.Width - 1 - MySymTaZGeneratorBorderLength
-                For y = MySymTaZGeneratorBorderLength To myBitmap.Height - 1 - MySymTaZGeneratorBorderLength
-                    If GetColor(bmd, x, y) <> backgroundColorInColor Then
+            For x = border To myBitmap.Width - 1 - border
+                For y = border To myBitmap.Height - 1 - border
+                    If GetColor(bmd, x, y) <> backgroundArgb Then
                         left = x
                         found = True
                         Exit For
@@ -404,9 +404,9 @@ Public Class Screenshot
             'Top
             currentSide = "top"
             found = False
-            For y = MySymTaZGeneratorBorderLength To myBitmap.Height - 1 - MySymTaZGeneratorBorderLength
-                For x = left To myBitmap.Width - 1 - MySymTaZGeneratorBorderLength
-                    If GetColor(bmd, x, y) <> backgroundColorInColor Then
+            For y = border To myBitmap.Height - 1 - border
+                For x = left To myBitmap.Width - 1 - border
+                    If GetColor(bmd, x, y) <> backgroundArgb Then
                         top = y
                         found = True
                         Exit For
@@ -421,9 +421,9 @@ Public Class Screenshot
             currentSide = "bottom"
             found = False
             ' Scanning upward stops at top, so bottom is never above top.
-            For y = myBitmap.Height - 1 - MySymTaZGeneratorBorderLength To top Step -1
-                For x = left To myBitmap.Width - 1 - MySymTaZGeneratorBorderLength
-                    If GetColor(bmd, x, y) <> backgroundColorInColor Then
+            For y = myBitmap.Height - 1 - border To top Step -1
+                For x = left To myBitmap.Width - 1 - border
+                    If GetColor(bmd, x, y) <> backgroundArgb Then
                         bottom = y
                         found = True
                         Exit For
@@ -437,9 +437,9 @@ Public Class Screenshot
             'Right
             currentSide = "right"
             found = False
-            For x = myBitmap.Width - 1 - MySymTaZGeneratorBorderLength To left Step -1
+            For x = myBitmap.Width - 1 - border To left Step -1
                 For y = top To bottom
-                    If GetColor(bmd, x, y) <> backgroundColorInColor Then
+                    If GetColor(bmd, x, y) <> backgroundArgb Then
                         right = x
                         found = True
                         Exit For

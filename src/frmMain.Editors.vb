@@ -550,12 +550,12 @@ Partial Public Class frmMain
 
             ' versucht den Text des Textfeldes zu lesen
             ' wenn es gelingt wird der Kalender auf diesen Tag gestellt
-            Dim string_date As New DateTime
+            Dim parsedDate As New DateTime
             ' With Nothing as provider, parsing uses the current culture. If the text does not
             ' match My.Settings.DateFormat, the calendar keeps its default date.
-            Dim success As Boolean = DateTime.TryParseExact(textBox.Text, My.Settings.DateFormat, Nothing, Globalization.DateTimeStyles.None, string_date)
+            Dim success As Boolean = DateTime.TryParseExact(textBox.Text, My.Settings.DateFormat, Nothing, Globalization.DateTimeStyles.None, parsedDate)
             If (success) Then
-                calendar.SetDate(string_date)
+                calendar.SetDate(parsedDate)
             End If
 
             ' The calendar is added to the button's parent, so its Top and Left are in the same

@@ -156,7 +156,7 @@ Partial Public Class frmMain
     Private Sub cmboColorStyle03_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmboColorStyle03.SelectedValueChanged
         ' Saves ReadyToDisplay and holds it False while the colours are changed below, then puts
         ' the saved value back before RefreshDisplay runs.
-        Dim tmp As Boolean = ReadyToDisplay
+        Dim isReady As Boolean = ReadyToDisplay
         ReadyToDisplay = False
         If GeometryHandler.WithColorstyle03 Then
             ' The "frei" style shows only the colour buttons that GeometryHandler allows for the
@@ -173,7 +173,7 @@ Partial Public Class frmMain
                 Colormanagement()
             End If
         End If
-        ReadyToDisplay = tmp
+        ReadyToDisplay = isReady
         RefreshDisplay()
     End Sub
 
@@ -212,7 +212,7 @@ Partial Public Class frmMain
     Private Sub cmboColorStyleBabs03_SelectedValueChanged(sender As Object, e As EventArgs) Handles cmboColorStyleBabs03.SelectedValueChanged
         ' Uses the same save-and-restore of ReadyToDisplay as the colour-style handler above. This
         ' style has only a back colour, so only that button is toggled.
-        Dim tmp As Boolean = ReadyToDisplay
+        Dim isReady As Boolean = ReadyToDisplay
         ReadyToDisplay = False
         If GeometryHandler.WithColorstyleBabs03 Then
             If DirectCast(cmboColorStyleBabs03.SelectedItem, ComboItem).id.Equals("frei") Then
@@ -222,7 +222,7 @@ Partial Public Class frmMain
                 ColormanagementBabs()
             End If
         End If
-        ReadyToDisplay = tmp
+        ReadyToDisplay = isReady
         RefreshDisplay()
     End Sub
 

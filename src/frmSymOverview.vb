@@ -15,7 +15,6 @@ Public Class frmSymOverview
     Private Sub frmSymOverview_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         'Locate this form
         Dim l_point As Point = frmMain.Location
-        l_point = New Point(l_point.X, frmMain.Location.Y)
         l_point.Offset(frmMain.Width, 0)
         Me.Location = l_point
 
@@ -59,7 +58,7 @@ Public Class frmSymOverview
                 Dim ext = svgFile.Substring(lastIndexOfDot)
                 ' For example "a.svg" becomes "a_TARN.svg"; the plain file is kept if this one
                 ' does not exist.
-                Dim fileWithTarn = svgFile.Remove(lastIndexOfDot) & "_TARN" & ext
+                Dim fileWithTarn = svgFile.Remove(lastIndexOfDot) & frmMain.TARN_SUFFIX & ext
                 If File.Exists(fileWithTarn) Then
                     svgFile = fileWithTarn
                 End If
@@ -99,8 +98,8 @@ Public Class frmSymOverview
                 l_svgSymbolOverview = l_svgSymbolOverview.Replace("<?xml version=""1.0"" encoding=""iso-8859-1""?>", "<?xml version=""1.0"" encoding=""utf-8""?>")
                 l_svgSymbolOverview = l_svgSymbolOverview.Replace("<svg version=""1.1""", "<!-- svg version=""1.1""") ' Comment out the svg start tag so that solely the symbol definitions remain in the string
                 Dim l_legendY As Double = 0.0
-                Dim l_parentXmlElement As Object
-                For Each l_parentXmlElement In l_symbolSelection.Items
+                Dim l_countedItem As Object
+                For Each l_countedItem In l_symbolSelection.Items
                     l_symbolOffsetWidth += l_symbolWidth
                     If l_symbolOffsetWidth > Me.webrSymOverview.Width - l_symbolWidth - My.Settings.Explorer_Svg_Offset Then
                         l_symbolOffsetWidth = 0
@@ -141,15 +140,15 @@ Public Class frmSymOverview
                 l_symbolOffsetHeight = 0
 
                 ' The for each loop adds a group to the svg for every symbol in the combobox of each tab. In the group a use tag is is inserted to show the symbol from the svg source file. 
-                Dim l_childXmlElement As Object
-                For Each l_childXmlElement In l_symbolSelection.Items
+                Dim l_symbolItem As Object
+                For Each l_symbolItem In l_symbolSelection.Items
                     ' The rect drawn by the background group sits at minus this shift in symbol
                     ' units, so after scaling it starts at the tile's left edge.
                     l_svgSymbolOverview += "<g transform=""matrix(" & l_matrix & " " & (l_symbolOffsetWidth + (My.Settings.getXtranslate + l_tabControlOffset) * l_aspectRatio) & " " & l_symbolOffsetHeight & ")"">" _
-                        + "<title>" + l_childXmlElement.ToString() + "</title>" _
+                        + "<title>" + l_symbolItem.ToString() + "</title>" _
                         + "<use xlink:href=""#" & My.Settings.TextareaTag & """/>" _
                         + "<use xlink:href=""#" & l_formstate & """/>" _
-                        + "<use xlink:href=""#" & CType(l_childXmlElement, ComboItem).id & """/></g>"
+                        + "<use xlink:href=""#" & CType(l_symbolItem, ComboItem).id & """/></g>"
 
                     l_symbolOffsetWidth += l_symbolWidth
                     If l_symbolOffsetWidth > Me.webrSymOverview.Width - l_symbolWidth - My.Settings.Explorer_Svg_Offset Then
