@@ -566,8 +566,8 @@ Public Class SVG
     Private Function CreateSymbolBody(ByRef myWidth As Double, ByRef myHeight As Double, ByRef myXTranslation As Double, ByRef myYTRanslation As Double) As String
 
         Dim body As String = String.Empty
-        Dim header2 As String
-        Dim header As String
+        Dim symbolElement As String
+        Dim hierarchyElement As String
         Dim stab As String
         Dim dashedStab As String
         Dim dashed As String
@@ -583,13 +583,13 @@ Public Class SVG
         Dim viewBox As Double
         Dim list As List(Of Double)
         Dim translation As Integer
-        Dim width1 As Double
+        Dim rightTextWidth As Double
         Dim hierarchy As String = Utility.GetComboActualId(frmMain.cmboHierarchy)
         Dim symbol As String = Utility.GetComboActualId(frmMain.cmboSymbol)
 
         ' read geometry from xml
-        header = frmMain.GeometryHandler.GetHierarchyElement(hierarchy)
-        header2 = frmMain.GeometryHandler.GetSymbolElement(symbol)
+        hierarchyElement = frmMain.GeometryHandler.GetHierarchyElement(hierarchy)
+        symbolElement = frmMain.GeometryHandler.GetSymbolElement(symbol)
         stab = frmMain.GeometryHandler.LinedStab
         dashedStab = frmMain.GeometryHandler.DottedStab
         dashed = frmMain.GeometryHandler.Dotted
@@ -615,8 +615,8 @@ Public Class SVG
 
                 translation = CInt(startX + My.Settings.SymbolMargin)
                 myWidth = myWidth + translation
-                header = MoveGroup(header, translation)
-                header2 = MoveGroup(header2, translation)
+                hierarchyElement = MoveGroup(hierarchyElement, translation)
+                symbolElement = MoveGroup(symbolElement, translation)
                 stab = MoveGroup(stab, translation)
                 dashedStab = MoveGroup(dashedStab, translation)
                 dashed = MoveGroup(dashed, translation)
@@ -626,19 +626,19 @@ Public Class SVG
         End If
 
         ' Step2: if two or more Texts (D,E,F) are longer, the viewbox must be enhanced
-        width1 = 0
+        rightTextWidth = 0
         If frmMain.GeometryHandler.WithTextBoxes Then
             list = New List(Of Double)
             list.Add(GetApproxTextWidth(frmMain.txtD.Text))
             list.Add(GetApproxTextWidth(frmMain.txtE.Text))
             list.Add(GetApproxTextWidth(frmMain.txtF.Text))
-            width1 = max(list)
+            rightTextWidth = max(list)
 
-            If width1 > 0 Then
+            If rightTextWidth > 0 Then
                 ' D, E and F start right of the geometry, so the width grows by the widest of them
                 ' plus one margin. Unlike G, H and J, these widths are not multiplied by
                 ' TextLengthFactor.
-                myWidth = myWidth + width1
+                myWidth = myWidth + rightTextWidth
                 myWidth = myWidth + My.Settings.SymbolMargin
             End If
 
@@ -663,8 +663,8 @@ Public Class SVG
                 If frmMain.chkStab.Checked Then viewBox = viewBox + 2
 
                 If viewBox > textLength Then
-                    If width1 > 0 Then
-                        If viewBox > textLength + My.Settings.SymbolMargin + width1 Then myWidth = myWidth + (viewBox - (textLength + My.Settings.SymbolMargin + width1))
+                    If rightTextWidth > 0 Then
+                        If viewBox > textLength + My.Settings.SymbolMargin + rightTextWidth Then myWidth = myWidth + (viewBox - (textLength + My.Settings.SymbolMargin + rightTextWidth))
                     Else
                         myWidth = myWidth + (viewBox - textLength)
                     End If
@@ -713,15 +713,15 @@ Public Class SVG
                 End If
                 ' The background is applied to the symbol element only, before the body is
                 ' assembled.
-                header2 = myColorHandler.ChangeBackgroundColor(header2, frmMain.GeometryHandler.BackColor, 0)
+                symbolElement = myColorHandler.ChangeBackgroundColor(symbolElement, frmMain.GeometryHandler.BackColor, 0)
             End If
         End If
 
         ' 2. add hierarchy
-        body = body + header
+        body = body + hierarchyElement
         body = body + Environment.NewLine
         ' 3. add symbol
-        body = body + header2
+        body = body + symbolElement
         body = body + Environment.NewLine
 
         ' 4. add stab - dashed when dotted is checked

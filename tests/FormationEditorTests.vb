@@ -1,6 +1,6 @@
 ''' <summary>
-''' Jobs 3, 4, 5, 11, 15 and 19 on the formation editor (regulation 52.002/03), and the rules they
-''' rest on.
+''' The formation editor (regulation 52.002/03): search, choices, colours, dates, New and the
+''' regulation button, and the rules they rest on.
 ''' </summary>
 <Collection("ui")>
 Public Class FormationEditorTests

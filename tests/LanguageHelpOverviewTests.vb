@@ -1,5 +1,5 @@
 ''' <summary>
-''' Jobs 16, 17 and 18: the languages, the overview window and the Help menu.
+''' The languages, the overview window and the Help menu.
 ''' </summary>
 <Collection("ui")>
 Public Class LanguageHelpOverviewTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' Job 1 and the cartouche and person-rescue tabs: the window starts and each tab writes the SVG of
+''' The start and the cartouche and person-rescue tabs: the window starts and each tab writes the SVG of
 ''' what was typed.
 ''' </summary>
 <Collection("ui")>

@@ -1,5 +1,6 @@
 ''' <summary>
-''' Jobs 2, 3, 5, 6, 7, 11 and 15 on the symbol editor, and the rules they rest on.
+''' The symbol editor: choices, search, colours, scale, preview settings, dates and New, and the
+''' rules they rest on.
 ''' </summary>
 <Collection("ui")>
 Public Class SymbolEditorTests
