@@ -762,19 +762,19 @@ Partial Public Class frmMain
     'Tabpage Extension Color
 
     Private Sub btnChangeForeColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeForeColor.Click
-        Dim frmC As Windows.Forms.ColorDialog = New Windows.Forms.ColorDialog()
-        If (frmC.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+        Dim colorDialog As Windows.Forms.ColorDialog = New Windows.Forms.ColorDialog()
+        If (colorDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             ' Colours are stored as strings. An empty string, as set in ResetColors, means no
             ' custom colour.
-            GeometryHandler.ForeColor = Utility.ColorToString(frmC.Color)
+            GeometryHandler.ForeColor = Utility.ColorToString(colorDialog.Color)
             RefreshDisplay()
         End If
     End Sub
 
     Private Sub btnChangeBackColor_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChangeBackColor.Click
-        Dim frmC As Windows.Forms.ColorDialog = New Windows.Forms.ColorDialog()
-        If (frmC.ShowDialog() = Windows.Forms.DialogResult.OK) Then
-            GeometryHandler.BackColor = Utility.ColorToString(frmC.Color)
+        Dim colorDialog As Windows.Forms.ColorDialog = New Windows.Forms.ColorDialog()
+        If (colorDialog.ShowDialog() = Windows.Forms.DialogResult.OK) Then
+            GeometryHandler.BackColor = Utility.ColorToString(colorDialog.Color)
             RefreshDisplay()
         End If
     End Sub

@@ -242,67 +242,67 @@ Partial Public Class frmMain
     Private Sub CreateMenu()
         Dim oMenuStrip As MenuStrip = Me.CustomMenuStrip
 
-        Dim oMenuFile As ToolStripMenuItem
+        Dim oMainMenu As ToolStripMenuItem
         Dim oSubMenu As ToolStripMenuItem
 
         oMenuStrip.Font = Me.Font
-        oMenuFile = New ToolStripMenuItem("File")
-        oMenuFile.Name = "mnuFile"
+        oMainMenu = New ToolStripMenuItem("File")
+        oMainMenu.Name = "mnuFile"
         oSubMenu = New ToolStripMenuItem("New", Nothing, New EventHandler(AddressOf MenuNew))
         oSubMenu.Name = "mnuNew"
         oSubMenu.ShortcutKeys = Keys.N Or Keys.Control
-        oMenuFile.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Open...", Nothing, New EventHandler(AddressOf MenuOpen))
         oSubMenu.Name = "mnuOpen"
         oSubMenu.ShortcutKeys = Keys.Control Or Keys.O
         oSubMenu.Image = My.Resources.Resources.open
-        oMenuFile.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Save as...", Nothing, New EventHandler(AddressOf MenuSaveAs))
         oSubMenu.Name = "mnuSaveAs"
         oSubMenu.ShortcutKeys = Keys.S Or Keys.Control
         oSubMenu.Image = My.Resources.Resources.save
-        oMenuFile.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Copy to clipboard", Nothing, New EventHandler(AddressOf MenuCopyToClipboard))
         oSubMenu.Name = "mnuCopyToClipboard"
         oSubMenu.ShortcutKeys = Keys.C Or Keys.Control
         oSubMenu.Image = My.Resources.Resources.copy
-        oMenuFile.DropDownItems.Add(oSubMenu)
-        oMenuFile.DropDownItems.Add(New ToolStripSeparator())
+        oMainMenu.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(New ToolStripSeparator())
         oSubMenu = New ToolStripMenuItem("Exit", Nothing, New EventHandler(AddressOf MenuExit))
         oSubMenu.Name = "mnuExit"
         oSubMenu.ShortcutKeys = Keys.B Or Keys.Control
-        oMenuFile.DropDownItems.Add(oSubMenu)
-        oMenuStrip.Items.Add(oMenuFile)
+        oMainMenu.DropDownItems.Add(oSubMenu)
+        oMenuStrip.Items.Add(oMainMenu)
 
-        oMenuFile = New ToolStripMenuItem("Settings")
-        oMenuFile.Name = "mnuSettings"
-        Dim oSubLanguageMenu As ToolStripMenuItem = New ToolStripMenuItem("Languages")
-        oSubLanguageMenu.Name = "mnuLanguages"
+        oMainMenu = New ToolStripMenuItem("Settings")
+        oMainMenu.Name = "mnuSettings"
+        Dim oSettingsMenu As ToolStripMenuItem = New ToolStripMenuItem("Languages")
+        oSettingsMenu.Name = "mnuLanguages"
         oSubMenu = New ToolStripMenuItem("Deutsch", Nothing, New EventHandler(AddressOf MenuLanguage))
         ' Each language item's Name is the language code that MenuLanguage stores in settings and
         ' uses to build the help file name.
         oSubMenu.Name = Language.GERMAN
         oSubMenu.ShortcutKeys = Keys.D Or Keys.Control
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Français", Nothing, New EventHandler(AddressOf MenuLanguage))
         oSubMenu.Name = Language.FRENCH
         oSubMenu.ShortcutKeys = Keys.F Or Keys.Control
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Italiano", Nothing, New EventHandler(AddressOf MenuLanguage))
         oSubMenu.Name = Language.ITALIAN
         oSubMenu.ShortcutKeys = Keys.I Or Keys.Control
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("English", Nothing, New EventHandler(AddressOf MenuLanguage))
         oSubMenu.Name = Language.ENGLISH
         oSubMenu.ShortcutKeys = Keys.E Or Keys.Control
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
-        oMenuFile.DropDownItems.Add(oSubLanguageMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSettingsMenu)
 
-        oSubLanguageMenu = New ToolStripMenuItem("Scale")
-        oSubLanguageMenu.Name = "mnuScale"
+        oSettingsMenu = New ToolStripMenuItem("Scale")
+        oSettingsMenu.Name = "mnuScale"
         oSubMenu = New ToolStripMenuItem("auto", Nothing, New EventHandler(AddressOf MenuScale))
         oSubMenu.Name = "auto"
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         ' Steps of 0.5 are exact in binary, so the Double loop gives exactly 1, 1.5 … 5 (nine
         ' items). With 6–10, 15, 20 and 30–50 the scale menu holds 21 items after "auto".
         For iScale As Double = 1.0 To 5.0 Step 0.5
@@ -310,28 +310,28 @@ Partial Public Class frmMain
             ' Double.ToString follows the current culture, so the item Name that reaches
             ' My.Settings.Scale and UpdateScaleFactor may read "1.5" or "1,5".
             oSubMenu.Name = iScale.ToString()
-            oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+            oSettingsMenu.DropDownItems.Add(oSubMenu)
         Next
         For iScale As Double = 6.0 To 10.0
             oSubMenu = New ToolStripMenuItem(iScale.ToString(), Nothing, New EventHandler(AddressOf MenuScale))
             oSubMenu.Name = iScale.ToString()
-            oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+            oSettingsMenu.DropDownItems.Add(oSubMenu)
         Next
         For iScale As Double = 15.0 To 20.0 Step 5
             oSubMenu = New ToolStripMenuItem(iScale.ToString(), Nothing, New EventHandler(AddressOf MenuScale))
             oSubMenu.Name = iScale.ToString()
-            oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+            oSettingsMenu.DropDownItems.Add(oSubMenu)
         Next
         For iScale As Double = 30.0 To 50.0 Step 10
             oSubMenu = New ToolStripMenuItem(iScale.ToString(), Nothing, New EventHandler(AddressOf MenuScale))
             oSubMenu.Name = iScale.ToString()
-            oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+            oSettingsMenu.DropDownItems.Add(oSubMenu)
         Next
-        oMenuFile.DropDownItems.Add(oSubLanguageMenu)
-        oMenuStrip.Items.Add(oMenuFile)
+        oMainMenu.DropDownItems.Add(oSettingsMenu)
+        oMenuStrip.Items.Add(oMainMenu)
 
-        oSubLanguageMenu = New ToolStripMenuItem("Date format")
-        oSubLanguageMenu.Name = "mnuDateFormat"
+        oSettingsMenu = New ToolStripMenuItem("Date format")
+        oSettingsMenu.Name = "mnuDateFormat"
         ' The sample date is taken once, when the menu is built, so the labels show that day in
         ' the current culture's month and day names.
         Dim dateSample As New Date()
@@ -340,55 +340,55 @@ Partial Public Class frmMain
         ' The Name holds the format string that MenuDateFormat stores; the Text is only a preview
         ' of that format.
         oSubMenu.Name = "dd.MM.yy"
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem(dateSample.ToString("dd.MM.yyyy"), Nothing, New EventHandler(AddressOf MenuDateFormat))
         oSubMenu.Name = "dd.MM.yyyy"
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem(dateSample.ToString("d. MMM yy"), Nothing, New EventHandler(AddressOf MenuDateFormat))
         oSubMenu.Name = "d. MMM yy"
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem(dateSample.ToString("d. MMMM yyyy"), Nothing, New EventHandler(AddressOf MenuDateFormat))
         oSubMenu.Name = "d. MMMM yyyy"
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem(dateSample.ToString("dddd d. MMMM yyyy"), Nothing, New EventHandler(AddressOf MenuDateFormat))
         oSubMenu.Name = "dddd d. MMMM yyyy"
-        oSubLanguageMenu.DropDownItems.Add(oSubMenu)
-        oMenuFile.DropDownItems.Add(oSubLanguageMenu)
-        oMenuStrip.Items.Add(oMenuFile)
+        oSettingsMenu.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSettingsMenu)
+        oMenuStrip.Items.Add(oMainMenu)
 
-        oMenuFile = New ToolStripMenuItem("Vorschau")
-        oMenuFile.Name = "mnuMainPreview"
+        oMainMenu = New ToolStripMenuItem("Vorschau")
+        oMainMenu.Name = "mnuMainPreview"
 
         oSubMenu = New ToolStripMenuItem("öffnen", Nothing, New EventHandler(AddressOf MenuPreview))
         oSubMenu.Name = "mnuPreview"
         oSubMenu.ShortcutKeys = Keys.P Or Keys.Control
-        oMenuFile.DropDownItems.Add(oSubMenu)
-        oMenuStrip.Items.Add(oMenuFile)
+        oMainMenu.DropDownItems.Add(oSubMenu)
+        oMenuStrip.Items.Add(oMainMenu)
 
-        oMenuFile = New ToolStripMenuItem("Help")
-        oMenuFile.Name = "mnuMainHelp"
+        oMainMenu = New ToolStripMenuItem("Help")
+        oMainMenu.Name = "mnuMainHelp"
         oSubMenu = New ToolStripMenuItem("Help...", Nothing, New EventHandler(AddressOf MenuHelp))
         oSubMenu.Name = "mnuHelp"
         oSubMenu.ShortcutKeys = Keys.H Or Keys.Control
         oSubMenu.Image = My.Resources.Resources.help
-        oMenuFile.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Source...", Nothing, New EventHandler(AddressOf MenuSource))
         oSubMenu.Name = "mnuSource"
         oSubMenu.ShortcutKeys = Keys.Q Or Keys.Control
-        oMenuFile.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("About...", Nothing, New EventHandler(AddressOf MenuAbout))
         oSubMenu.Name = "mnuAbout"
         oSubMenu.ShortcutKeys = Keys.A Or Keys.Control
-        oMenuFile.DropDownItems.Add(oSubMenu)
-        oMenuFile.DropDownItems.Add(New ToolStripSeparator()) ' To Insert a split line
+        oMainMenu.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(New ToolStripSeparator()) ' To Insert a split line
         oSubMenu = New ToolStripMenuItem("Register...", Nothing, New EventHandler(AddressOf MenuRegister))
         oSubMenu.Name = "mnuRegister"
         oSubMenu.ShortcutKeys = Keys.R Or Keys.Control
-        oMenuFile.DropDownItems.Add(oSubMenu)
+        oMainMenu.DropDownItems.Add(oSubMenu)
         oSubMenu = New ToolStripMenuItem("Support...", Nothing, New EventHandler(AddressOf MenuSupport))
         oSubMenu.Name = "mnuSupport"
-        oMenuFile.DropDownItems.Add(oSubMenu)
-        oMenuStrip.Items.Add(oMenuFile)
+        oMainMenu.DropDownItems.Add(oSubMenu)
+        oMenuStrip.Items.Add(oMainMenu)
 
         oMenuStrip.Dock = DockStyle.Top
         ' Every menu handler searches Me.MainMenuStrip for "mnuSettings", so this assignment must
